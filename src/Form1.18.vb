@@ -1,0 +1,20 @@
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Sums red, green and blue, ignoring alpha: 0 to 765, white giving 765, so Short never
+    ''' overflows.
+    ''' </summary>
+    Private Shared Function SumaComponentes(ByVal colorOrigen As Color) As Short
+        Dim rojo As Short = Int(Color.FromArgb(colorOrigen.ToArgb()).R)
+        Dim colorAzul As Color
+        Dim colorVerde As Color = Color.FromArgb(colorOrigen.ToArgb())
+        Dim suma As Short = rojo + Int(colorVerde.G)
+        colorAzul = Color.FromArgb(colorOrigen.ToArgb())
+        Return suma + Int(colorAzul.B)
+    End Function
+
+    Private Shared Function Identidad(ByVal valor As Object) As Object
+        Return valor
+    End Function
+End Class
