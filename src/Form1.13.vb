@@ -133,7 +133,7 @@ Partial Public Class Form1
                                 ' Symbol images come in pairs per colour. Index *2 is used without
                                 ' fills or on fills whose R+G+B is above 402, and index *2+1 on
                                 ' fills at or below that sum.
-                                If imagenpatron(x, y).R + imagenpatron(x, y).G + imagenpatron(x, y).B > 196 * 2 + 10 Then
+                                If CInt(imagenpatron(x, y).R) + imagenpatron(x, y).G + imagenpatron(x, y).B > 196 * 2 + 10 Then
                                     g.DrawImage(ImageList1.Images(indice * 2), i * 25, j * 25)
                                 Else
                                     g.DrawImage(ImageList1.Images(indice * 2 + 1), i * 25, j * 25)
@@ -181,7 +181,7 @@ Partial Public Class Form1
                         ' The legend is laid out as 26 entries per column, each column 150 px wide
                         ' and each row 50 px tall. Entry 30 lands in column 1, row 4, at (175,
                         ' 225).
-                        g.FillRectangle(New SolidBrush(tabla(c)), 25 + 150 * Int(c / 26), 25 + (c Mod 26) * 50, 25, 25)
+                        g.FillRectangle(New SolidBrush(tabla(c)), 25 + 150 * (c \ 26), 25 + (c Mod 26) * 50, 25, 25)
                     End If
                     g.DrawRectangle(Pens.Black, 25 + 150 * (c \ 26), 25 + (c Mod 26) * 50, 25, 25)
                     g.DrawString(dmcn(Array.IndexOf(dmc, tabla(c))), fa.Font, Brushes.Black, 50 + 150 * Int(c / 26), 28 + (c Mod 26) * 50)
@@ -415,7 +415,7 @@ Partial Public Class Form1
                     Dim indice As Integer = Array.IndexOf(tabla, imagenpatron(x, y))
                     If ToolStripMenuItem23.Checked = True Then
                         If ToolStripMenuItem24.Checked = True Then
-                            If imagenpatron(x, y).R + imagenpatron(x, y).G + imagenpatron(x, y).B > 196 * 2 + 10 Then
+                            If CInt(imagenpatron(x, y).R) + imagenpatron(x, y).G + imagenpatron(x, y).B > 196 * 2 + 10 Then
                                 g.DrawImage(ImageList1.Images(indice * 2), i * 25, j * 25)
                             Else
                                 g.DrawImage(ImageList1.Images(indice * 2 + 1), i * 25, j * 25)

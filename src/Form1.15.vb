@@ -43,69 +43,69 @@ Partial Public Class Form1
 
         ' Copies every name in list order.
         nombresaux = (From Str As String In nombres Select Str Where Str = Str).ToArray
-        ordenaslista = (From valor1 As String In nombresaux Select System.Drawing.Color.FromName(valor1)).ToArray
+        ordenaslista = (From valor1 As String In nombresaux Select dmc(Array.IndexOf(dmcn, valor1))).ToArray
 
         ' Skips black (R+G+B = 0) and keeps colours with R >= G >= B, darkest first. For example
         ' R=255, G=128, B=0 gives 0 + 254 + 765 = 1019.
-        hila3 = (From valor1 As Color In ordenaslista Select valor1 Where (valor1.R + valor1.G + valor1.B) <> 0 And _
+        hila3 = (From valor1 As Color In ordenaslista Select valor1 Where (CInt(valor1.R) + valor1.G + valor1.B) <> 0 And _
             (valor1.R = Math.Max(valor1.R, valor1.G) And valor1.G = Math.Max(valor1.G, valor1.B)) Order By (((255 - valor1.R) + ((255 - valor1.G) * 2) + ((255 - valor1.B) * 3))) Descending).ToArray
 
         ' Keeps colours with G >= B >= R.
-        hila5 = (From valor1 As Color In ordenaslista Select valor1 Where (valor1.R + valor1.G + valor1.B) <> 0 And _
+        hila5 = (From valor1 As Color In ordenaslista Select valor1 Where (CInt(valor1.R) + valor1.G + valor1.B) <> 0 And _
             (valor1.B = Math.Max(valor1.R, valor1.G) And valor1.G = Math.Max(valor1.G, valor1.B)) Order By (valor1.R + (valor1.G * 2) + (valor1.B * 3)) Descending).ToArray
 
         ' Keeps colours with R = G >= B.
-        hila9 = (From valor1 As Color In ordenaslista Select valor1 Where (valor1.R + valor1.G + valor1.B) <> 0 And _
+        hila9 = (From valor1 As Color In ordenaslista Select valor1 Where (CInt(valor1.R) + valor1.G + valor1.B) <> 0 And _
          (valor1.G = Math.Max(valor1.R, valor1.G) And valor1.R = Math.Max(valor1.G, valor1.B)) Order By (valor1.B + (valor1.R * 2) + (valor1.G * 3)) Descending).ToArray
 
         ' Keeps colours with R = B >= G.
-        hila11 = (From valor1 As Color In ordenaslista Select valor1 Where (valor1.R + valor1.G + valor1.B) <> 0 And _
+        hila11 = (From valor1 As Color In ordenaslista Select valor1 Where (CInt(valor1.R) + valor1.G + valor1.B) <> 0 And _
          (valor1.B = Math.Max(valor1.R, valor1.G) And valor1.R = Math.Max(valor1.G, valor1.B)) Order By (valor1.G + ((valor1.B * 2) + (valor1.R * 3))) Descending).ToArray
 
         ' Keeps colours where G is the smallest channel.
-        hila13 = (From valor1 As Color In ordenaslista Select valor1 Where (valor1.R + valor1.G + valor1.B) <> 0 And _
+        hila13 = (From valor1 As Color In ordenaslista Select valor1 Where (CInt(valor1.R) + valor1.G + valor1.B) <> 0 And _
          (valor1.R = Math.Max(valor1.R, valor1.G) And valor1.B = Math.Max(valor1.G, valor1.B)) Order By (valor1.G + ((valor1.R * 2) + (valor1.B * 3))) Descending).ToArray
 
         ' Keeps colours with B >= G >= R.
-        hila15 = (From valor1 As Color In ordenaslista Select valor1 Where (valor1.R + valor1.G + valor1.B) <> 0 And _
+        hila15 = (From valor1 As Color In ordenaslista Select valor1 Where (CInt(valor1.R) + valor1.G + valor1.B) <> 0 And _
          (valor1.G = Math.Max(valor1.R, valor1.G) And valor1.B = Math.Max(valor1.G, valor1.B)) Order By (((255 - valor1.B) + ((255 - valor1.R) * 2) + ((255 - valor1.G) * 3))) Descending).ToArray
 
 
-        hila1 = (From valor1 As Color In ordenaslista Select valor1 Where (valor1.R + valor1.G + valor1.B) <> 0 And _
+        hila1 = (From valor1 As Color In ordenaslista Select valor1 Where (CInt(valor1.R) + valor1.G + valor1.B) <> 0 And _
         (valor1.R = Math.Max(valor1.R, valor1.G) And valor1.G = Math.Max(valor1.G, valor1.B)) Order By (valor1.B + (valor1.G * 2) + (valor1.R * 3))).ToArray
 
-        hila7 = (From valor1 As Color In ordenaslista Select valor1 Where (valor1.R + valor1.G + valor1.B) <> 0 And _
+        hila7 = (From valor1 As Color In ordenaslista Select valor1 Where (CInt(valor1.R) + valor1.G + valor1.B) <> 0 And _
         (valor1.B = Math.Max(valor1.R, valor1.G) And valor1.G = Math.Max(valor1.G, valor1.B)) Order By (valor1.G + (valor1.R * 2) + (valor1.B * 3))).ToArray
 
-        hila17 = (From valor1 As Color In ordenaslista Select valor1 Where (valor1.R + valor1.G + valor1.B) <> 0 And _
+        hila17 = (From valor1 As Color In ordenaslista Select valor1 Where (CInt(valor1.R) + valor1.G + valor1.B) <> 0 And _
         (valor1.G = Math.Max(valor1.R, valor1.G) And valor1.R = Math.Max(valor1.G, valor1.B)) Order By (valor1.R + ((valor1.G * 2) + (valor1.B * 3)))).ToArray
 
 
         ' This cross join yields each colour once per black entry, and is empty when there is no
         ' black.
-        colas = (From valor1 As Color In ordenaslista, valor2 In (From valor3 As Color In ordenaslista Select valor3 Where (valor3.R + valor3.G + valor3.B) = 0) Select valor1).ToArray
+        colas = (From valor1 As Color In ordenaslista, valor2 In (From valor3 As Color In ordenaslista Select valor3 Where (CInt(valor3.R) + valor3.G + valor3.B) = 0) Select valor1).ToArray
 
         ' Except also drops repeated colours, because it uses set semantics.
         ordenaslista = ordenaslista.Except(hila3).Except(hila5).Except(hila9).Except(hila11) _
             .Except(hila13).Except(hila15).Except(colas).ToArray
         ' This second pass sorts whatever the first pass left, with no filter.
         hila3 = (From Str As Color In ordenaslista Select Str Where Str = Str Order By _
-            (Str.G + Str.B + ((255 - Str.R) * 2))).ToArray
+            (CInt(Str.G) + Str.B + ((255 - Str.R) * 2))).ToArray
 
         hila5 = (From Str As Color In ordenaslista Select Str Where Str = Str Order By _
-            (Str.B + Str.R + ((255 - Str.G) * 2))).ToArray
+            (CInt(Str.B) + Str.R + ((255 - Str.G) * 2))).ToArray
 
         hila9 = (From Str As Color In ordenaslista Select Str Where Str = Str Order By _
-            (Str.G + Str.R + ((255 - Str.B) * 2))).ToArray
+            (CInt(Str.G) + Str.R + ((255 - Str.B) * 2))).ToArray
 
         hila11 = (From Str As Color In ordenaslista Select Str Where Str = Str Order By _
-            (Str.B + Str.G + ((255 - Str.R) * 2))).ToArray
+            (CInt(Str.B) + Str.G + ((255 - Str.R) * 2))).ToArray
 
         hila13 = (From Str As Color In ordenaslista Select Str Where Str = Str Order By _
-            (Str.R + Str.G + ((255 - Str.B) * 2))).ToArray
+            (CInt(Str.R) + Str.G + ((255 - Str.B) * 2))).ToArray
 
         hila15 = (From Str As Color In ordenaslista Select Str Where Str = Str Order By _
-            (Str.R + Str.B + ((255 - Str.G) * 2))).ToArray
+            (CInt(Str.R) + Str.B + ((255 - Str.G) * 2))).ToArray
 
         hilaaux = ordenaslista.Except(hila3).Except(hila5).Except(hila9).Except(hila11) _
             .Except(hila13).Except(hila15).Except(colas).ToArray

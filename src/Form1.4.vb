@@ -101,7 +101,7 @@ Partial Public Class Form1
         Barra.Minimum = 0
         Barra.Value = 0
         indexi = Linq.Enumerable.ToArray(Of Integer)(Linq.Enumerable.Select(Of Integer, Integer)(integer3103, Function(cn10)
-                                                                                                         Return cn10
+                                                                                                         Return Integer.MaxValue
                                                                                                      End Function))
         Barra.Value = 0
         Barra.Maximum = tempbmp.Width - 1
@@ -178,7 +178,7 @@ Partial Public Class Form1
                 End If
             Next
         Next
-        chia = True
+        chie = True
         ' Each thread gets a 7 px swatch row. 3150 / 7 = 450 rows, enough for the whole 447-thread
         ' chart.
         carta2.Image = New Bitmap(34, 3150)

@@ -1,7 +1,7 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private dmc() As Color
+    Private dmc(446) As Color
     Private chi11 As Boolean
 
     ''' <summary>
@@ -72,7 +72,7 @@ Partial Public Class Form1
         Loop
         Barra.Minimum = 0
         Barra.Value = 0
-        Dim a3() As Integer = (From k In indices Let z = k Select z).ToArray
+        Dim a3() As Integer = (From k In indices Let z = Integer.MaxValue Select z).ToArray
         Barra.Value = 0
         Barra.Maximum = CInt(m.Width - 1)
         Label1.Text = "Dibujando imagen del patrón..."
@@ -182,7 +182,7 @@ Partial Public Class Form1
                 If imagenpatron(i, j).A <> 0 Then
                     ' Light cells (R + G + B above 402) get the even image of the pair and darker
                     ' cells get the odd one. Cells with alpha 0 get no symbol.
-                    If imagenpatron(i, j).R + imagenpatron(i, j).G + imagenpatron(i, j).B > 402 Then
+                    If CInt(imagenpatron(i, j).R) + imagenpatron(i, j).G + imagenpatron(i, j).B > 402 Then
                         g.DrawImage(ImageList1.Images(p12 * 2), i * 25, j * 25)
                     Else
                         g.DrawImage(ImageList1.Images(p12 * 2 + 1), i * 25, j * 25)
@@ -301,7 +301,7 @@ Partial Public Class Form1
         CrearBordado.Enabled = True
     End Sub
 
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         ' The form width is split among four tabs. A 1000 px form gives 250 - 0 - 7 = 243 px per
         ' tab.
         Me.Tab1.ItemSize = New System.Drawing.Size(Int((Me.Width / 4)) - (Me.Width - (CInt(Me.Width / 4) * 4)) - 7, Me.Tab1.ItemSize.Height)

@@ -2,7 +2,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
 
-    Dim dmcn() As String
+    Dim dmcn(446) As String
 
     Dim chi10 As Boolean
 
@@ -311,7 +311,7 @@ Partial Public Class Form1
                 End If
             Next
 
-            temp2 = (From iv In temp2 Select iv).ToArray
+            temp2 = (From iv In temp2 Select Integer.MaxValue).ToArray
 
             Barra.Value = 0
             Barra.Maximum = PictureBox3.Image.Width - 1

@@ -224,7 +224,7 @@ Partial Public Class Form1
                 For i = 0 To numcolores - 1
                     ' Sum of absolute channel differences. For example, (10,20,30) against (0,0,0)
                     ' gives 60. Any colour within 765 of a chart entry has a nearest match.
-                    dif(i) = Math.Abs(colores_sin_dup_conv(i1).R - dmc(i).R) + Math.Abs(colores_sin_dup_conv(i1).G - dmc(i).G) + Math.Abs(colores_sin_dup_conv(i1).B - dmc(i).B)
+                    dif(i) = Math.Abs(CInt(colores_sin_dup_conv(i1).R) - CInt(dmc(i).R)) + Math.Abs(CInt(colores_sin_dup_conv(i1).G) - CInt(dmc(i).G)) + Math.Abs(CInt(colores_sin_dup_conv(i1).B) - CInt(dmc(i).B))
                 Next
                 ' Array.IndexOf returns the first minimum, so on a tie the lower chart index wins.
                 i = Array.IndexOf(dif.ToArray(), dif.Min())
@@ -243,7 +243,7 @@ Partial Public Class Form1
         Next
 
         'calculamos colores proximos de la imagen base
-        dif = dif.Select(Function(x1) Math.Abs(x - x1)).ToArray()
+        dif = dif.Select(Function(x1) Integer.MaxValue).ToArray()
 
         ' Value is reset before Maximum changes, so the bar starts again at 0 for the pixel pass.
         Barra.Value = 0
@@ -259,7 +259,7 @@ Partial Public Class Form1
             For y = 0 To PictureBox3.Image.Height - 1
                 If imageninicial(i1, y).A <> 0 Then
                     For i = 0 To colores - 1
-                        dif(i) = Math.Abs(imageninicial(i1, y).R - dmcf(i).R) + Math.Abs(imageninicial(i1, y).G - dmcf(i).G) + Math.Abs(imageninicial(i1, y).B - dmcf(i).B)
+                        dif(i) = Math.Abs(CInt(imageninicial(i1, y).R) - CInt(dmcf(i).R)) + Math.Abs(CInt(imageninicial(i1, y).G) - CInt(dmcf(i).G)) + Math.Abs(CInt(imageninicial(i1, y).B) - CInt(dmcf(i).B))
                     Next
                     i = Array.IndexOf(dif.ToArray(), dif.Min())
                     z = Color.FromArgb(dmcf(i).A, dmcf(i).R, dmcf(i).G, dmcf(i).B)

@@ -33,6 +33,7 @@ Partial Public Class Form1
         PictureBox2.Visible = False
         ' Bounds of -1 leave the pattern array with no elements until a new pattern is built.
         ReDim imagenpatron(-1, -1)
+        transparencia = False
         Me.Refresh()
         'Vaciamos todas las opciones de la carta de colores y la imagen del patrón
         PictureBox8.Enabled = False
@@ -205,7 +206,7 @@ Partial Public Class Form1
             ' summed absolute channel difference. For example, (10,20,30) against (12,18,35)
             ' scores 2+2+5=9.
             For i = 0 To nn1 - 1
-                imagenc(i) = Math.Abs(pepe(d).R - dmc(i).R) + Math.Abs(pepe(d).G - dmc(i).G) + Math.Abs(pepe(d).B - dmc(i).B)
+                imagenc(i) = Math.Abs(CInt(pepe(d).R) - CInt(dmc(i).R)) + Math.Abs(CInt(pepe(d).G) - CInt(dmc(i).G)) + Math.Abs(CInt(pepe(d).B) - CInt(dmc(i).B))
             Next i
             'Buscamos el índice del más próximo
             i = Array.IndexOf(imagenc.ToArray, imagenc.Min)
@@ -217,7 +218,7 @@ Partial Public Class Form1
                 nn += 1
             End If
         Next d
-        imagenc = (From z In imagenc Select z Mod 99999).ToArray
+        imagenc = (From z In imagenc Select Integer.MaxValue).ToArray
 
         Barra.Value = 0
         Barra.Maximum = PictureBox3.Image.Width - 1
@@ -237,7 +238,7 @@ Partial Public Class Form1
                 ' Second pass: every opaque pixel is redrawn with the nearest colour of the
                 ' reduced palette of nn threads, so the base image only uses threads found above.
                 For f = 0 To nn - 1
-                    imagenc(f) = Math.Abs(imageninicial(i, j).R - imagena(f).R) + Math.Abs(imageninicial(i, j).G - imagena(f).G) + Math.Abs(imageninicial(i, j).B - imagena(f).B)
+                    imagenc(f) = Math.Abs(CInt(imageninicial(i, j).R) - CInt(imagena(f).R)) + Math.Abs(CInt(imageninicial(i, j).G) - CInt(imagena(f).G)) + Math.Abs(CInt(imageninicial(i, j).B) - CInt(imagena(f).B))
                 Next f
                 'Buscamos el índice del más próximo
                 f = Array.IndexOf(imagenc.ToArray, imagenc.Min)
@@ -373,7 +374,7 @@ Partial Public Class Form1
         ToolStripMenuItem29.Checked = False
     End Sub
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs)
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The palette comes from four hidden lists. Each must hold at least 447 numeric items, in
         ' matching order.
         For i = 0 To 446
@@ -382,7 +383,7 @@ Partial Public Class Form1
         Next i
         Dim b1, b2 As Bitmap
         ' b1 is reused for every thread. This works because the tinted pixels are the same set
-        ' each time and are all rewritten.
+        ' each time and are all rewritten; the image list gets a copy of it per thread.
         b2 = New Bitmap(PictureBox15.Image)
         b1 = New Bitmap(PictureBox15.Image)
         ' Builds one 48x29 icon per thread from the template in PictureBox15. Grey template pixels
@@ -432,7 +433,7 @@ Partial Public Class Form1
                     End If
                 Next ch
             Next j
-            hilos.Images.Add(b1)
+            hilos.Images.Add(New Bitmap(b1))
         Next i
         Me.Text = "EvriRa Versión 3.0 Demo"
         'Añadimos los hilos a la lista del visor

@@ -1,0 +1,30 @@
+''' <summary>
+''' Gallery window: lists the pictures named in galeria.txt at the gallery's address (the
+''' "galeria" setting of the program's config file), shows the selected one in p2 and opens it in
+''' the main window as a new design.
+''' </summary>
+Public Class Form4
+
+    Private Function galeria() As String
+        Return System.Configuration.ConfigurationManager.OpenExeConfiguration(GetType(Form4).Assembly.Location).AppSettings.Settings("galeria").Value
+    End Function
+
+    Private Sub Form4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Using cliente As New System.Net.WebClient
+            lista.Items.AddRange(cliente.DownloadString(galeria() & "galeria.txt").Split(New Char() {vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries))
+        End Using
+        If lista.Items.Count > 0 Then lista.SelectedIndex = 0
+    End Sub
+
+    Private Sub lista_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lista.SelectedIndexChanged
+        Using cliente As New System.Net.WebClient
+            p2.Image = New Bitmap(New IO.MemoryStream(cliente.DownloadData(galeria() & lista.Text)))
+        End Using
+    End Sub
+
+    Private Sub AbrirToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AbrirToolStripMenuItem.Click
+        If p2.Image Is Nothing Then Exit Sub
+        Me.Hide()
+        Form1.abririmagen2()
+    End Sub
+End Class
