@@ -306,7 +306,7 @@ Partial Public Class Form1
             pluma2 = Pens.Black
         End If
         ' Same distinct query as the legend, so a symbol's index here matches its legend entry.
-        cordmc = (From pixel In imagenpatron Select pixel Distinct).ToArray
+        cordmc = (From pixel In imagenpatron Select pixel Where pixel.A <> 0 Distinct).ToArray
         If trac.Value < trac.Maximum Then
             For i = 0 To ly
                 For j = 0 To lx

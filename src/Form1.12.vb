@@ -86,7 +86,7 @@ Partial Public Class Form1
         End If
         Dim l2 As Integer
         Dim dmc_c() As Object
-        dmc_c = (From x In imagenpatron Select x Where Not x Is Nothing Distinct).ToArray
+        dmc_c = (From x In imagenpatron Select x Where x.A <> 0 Distinct).ToArray
         Dim i_Color As Integer
 
         ' trac.Maximum selects the summary sheet instead of a pattern sheet.

@@ -1,6 +1,7 @@
 Imports System.Globalization
 Imports System.Reflection
 Imports System.Threading
+Imports Xunit
 
 <Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -86,6 +87,25 @@ Public MustInherit Class Ui
         Next
         Return b
     End Function
+
+    ''' <summary>
+    ''' The text is on the sheet as the program draws it: rendered alone at the same place, in
+    ''' the sheet's coordinates (origin 59, 50), each of its pixels is on the sheet.
+    ''' </summary>
+    Protected Shared Sub Escrito(ByVal hoja As Image, ByVal texto As String, ByVal fuente As Font, ByVal x As Single, ByVal y As Single)
+        Dim h = CType(hoja, Bitmap)
+        Using ref As New Bitmap(h.Width, h.Height), g = Graphics.FromImage(ref)
+            g.TranslateTransform(59, 50)
+            g.FillRectangle(Brushes.White, -59, -50, ref.Width + 1, ref.Height + 1)
+            g.DrawString(texto, fuente, Brushes.Black, x, y)
+            Dim caja = g.MeasureString(texto, fuente)
+            For i = CInt(59 + x) To CInt(59 + x + caja.Width) - 1
+                For j = CInt(50 + y) To CInt(50 + y + caja.Height) - 1
+                    If ref.GetPixel(i, j).ToArgb() <> -1 Then Assert.True(ref.GetPixel(i, j) = h.GetPixel(i, j), texto & " no está en la hoja")
+                Next
+            Next
+        End Using
+    End Sub
 
     Protected Shared Function Distancia(ByVal a As Color, ByVal b As Color) As Integer
         Return Math.Abs(CInt(a.R) - b.R) + Math.Abs(CInt(a.G) - b.G) + Math.Abs(CInt(a.B) - b.B)
