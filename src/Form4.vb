@@ -9,11 +9,18 @@ Public Class Form4
         Return System.Configuration.ConfigurationManager.OpenExeConfiguration(GetType(Form4).Assembly.Location).AppSettings.Settings("galeria").Value
     End Function
 
-    Private Sub Form4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Using cliente As New System.Net.WebClient
-            lista.Items.AddRange(cliente.DownloadString(galeria() & "galeria.txt").Split(New Char() {vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries))
-        End Using
-        If lista.Items.Count > 0 Then lista.SelectedIndex = 0
+    ''' <summary>
+    ''' The list is read as the window is first shown, before it appears, so that a failure to read
+    ''' it reaches the caller of Show: Form1's gallery menu then reports it and hides this window.
+    ''' </summary>
+    Protected Overrides Sub SetVisibleCore(ByVal value As Boolean)
+        If value AndAlso lista.Items.Count = 0 Then
+            Using cliente As New System.Net.WebClient
+                lista.Items.AddRange(cliente.DownloadString(galeria() & "galeria.txt").Split(New Char() {vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries))
+            End Using
+            If lista.Items.Count > 0 Then lista.SelectedIndex = 0
+        End If
+        MyBase.SetVisibleCore(value)
     End Sub
 
     Private Sub lista_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lista.SelectedIndexChanged
