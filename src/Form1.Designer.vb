@@ -503,9 +503,9 @@ Partial Class Form1
         '
         'TableLayoutPanel1
         '
-        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 40.0!))
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 54.0!))
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 40.0!))
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 54.0!))
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 0.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
@@ -1007,7 +1007,7 @@ Partial Class Form1
         '
         'CheckBox2
         '
-        Me.CheckBox2.Location = New System.Drawing.Point(4, 56)
+        Me.CheckBox2.Location = New System.Drawing.Point(4, 50)
         Me.CheckBox2.Size = New System.Drawing.Size(76, 20)
         Me.CheckBox2.Text = "Texto 2"
         Me.CheckBox2.Enabled = False
@@ -1015,14 +1015,14 @@ Partial Class Form1
         '
         'texto2
         '
-        Me.texto2.Location = New System.Drawing.Point(84, 56)
+        Me.texto2.Location = New System.Drawing.Point(84, 50)
         Me.texto2.Size = New System.Drawing.Size(140, 20)
         Me.texto2.Enabled = False
         Me.texto2.Name = "texto2"
         '
         'CheckBox3
         '
-        Me.CheckBox3.Location = New System.Drawing.Point(4, 88)
+        Me.CheckBox3.Location = New System.Drawing.Point(4, 76)
         Me.CheckBox3.Size = New System.Drawing.Size(76, 20)
         Me.CheckBox3.Text = "Texto 3"
         Me.CheckBox3.Enabled = False
@@ -1030,14 +1030,14 @@ Partial Class Form1
         '
         'texto3
         '
-        Me.texto3.Location = New System.Drawing.Point(84, 88)
+        Me.texto3.Location = New System.Drawing.Point(84, 76)
         Me.texto3.Size = New System.Drawing.Size(140, 20)
         Me.texto3.Enabled = False
         Me.texto3.Name = "texto3"
         '
         'CheckBox4
         '
-        Me.CheckBox4.Location = New System.Drawing.Point(4, 120)
+        Me.CheckBox4.Location = New System.Drawing.Point(4, 102)
         Me.CheckBox4.Size = New System.Drawing.Size(76, 20)
         Me.CheckBox4.Text = "Logotipo"
         Me.CheckBox4.Enabled = False
@@ -1045,14 +1045,14 @@ Partial Class Form1
         '
         'PictureBox8
         '
-        Me.PictureBox8.Location = New System.Drawing.Point(84, 120)
+        Me.PictureBox8.Location = New System.Drawing.Point(84, 102)
         Me.PictureBox8.Size = New System.Drawing.Size(30, 30)
         Me.PictureBox8.Enabled = False
         Me.PictureBox8.Name = "PictureBox8"
         '
         'CheckBox5
         '
-        Me.CheckBox5.Location = New System.Drawing.Point(4, 152)
+        Me.CheckBox5.Location = New System.Drawing.Point(4, 128)
         Me.CheckBox5.Size = New System.Drawing.Size(76, 20)
         Me.CheckBox5.Text = "Fecha"
         Me.CheckBox5.Enabled = False
@@ -1060,14 +1060,14 @@ Partial Class Form1
         '
         'DateTimePicker1
         '
-        Me.DateTimePicker1.Location = New System.Drawing.Point(84, 152)
+        Me.DateTimePicker1.Location = New System.Drawing.Point(84, 128)
         Me.DateTimePicker1.Size = New System.Drawing.Size(140, 20)
         Me.DateTimePicker1.Enabled = False
         Me.DateTimePicker1.Name = "DateTimePicker1"
         '
         'CheckBox6
         '
-        Me.CheckBox6.Location = New System.Drawing.Point(4, 184)
+        Me.CheckBox6.Location = New System.Drawing.Point(4, 154)
         Me.CheckBox6.Size = New System.Drawing.Size(76, 20)
         Me.CheckBox6.Text = "Prefijo"
         Me.CheckBox6.Enabled = False
@@ -1075,7 +1075,7 @@ Partial Class Form1
         '
         'prefijo
         '
-        Me.prefijo.Location = New System.Drawing.Point(84, 184)
+        Me.prefijo.Location = New System.Drawing.Point(84, 154)
         Me.prefijo.Size = New System.Drawing.Size(140, 20)
         Me.prefijo.Text = "AH-"
         Me.prefijo.Enabled = False
@@ -1090,7 +1090,7 @@ Partial Class Form1
         '
         'Label5
         '
-        Me.Label5.Location = New System.Drawing.Point(4, 218)
+        Me.Label5.Location = New System.Drawing.Point(4, 182)
         Me.Label5.Size = New System.Drawing.Size(220, 16)
         Me.Label5.Text = "El prefijo da nombre a los archivos"
         Me.Label5.Name = "Label5"
@@ -1112,6 +1112,7 @@ Partial Class Form1
         Me.Panel10.Controls.Add(Me.Label4)
         Me.Panel10.Controls.Add(Me.Label5)
         Me.Panel10.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel10.AutoScroll = True
         Me.Panel10.Enabled = False
         Me.Panel10.Name = "Panel10"
         '
