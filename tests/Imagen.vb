@@ -89,6 +89,10 @@ Public Class Imagen
 
         Llamar("carta2_MouseDown1", f.carta2, New MouseEventArgs(MouseButtons.Left, 1, 5, 3, 0))
         Assert.Equal({hiloAmarillo, hiloRojo}, Paleta())
+        Pulsar(5, 25)
+        Dim k As Double = f.PictureBox2.Image.Width / 20
+        Llamar("PictureBox2_MouseDown1", f.PictureBox2, New MouseEventArgs(MouseButtons.Left, 1, CInt(5 * k), CInt(25.5 * k), 0))
+        Assert.Equal({hiloAmarillo, hiloRojo}, Paleta())
         Assert.DoesNotContain(hiloAzul, Patron().Cast(Of Color))
         Assert.Equal(2, f.listahilos.CheckedItems.Count)
         Llamar("PictureBox2_MouseDown1", f.PictureBox2, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
