@@ -157,6 +157,8 @@ Public Class Hojas
         Patron100x120()
         f.texto1.Enabled = True
         f.texto1.Text = "Rosa"
+        f.PictureBox8.Image = Bandas(30, Color.Red, 15)
+        f.PictureBox8.Enabled = True
         f.CheckBox5.Checked = True
         Assert.True(f.DateTimePicker1.Enabled)
         f.CheckBox6.Checked = True
@@ -167,6 +169,7 @@ Public Class Hojas
         VerHoja(1, 1)
         Escrito(f.PictureBox11.Image, "Rosa", f.texto1.Font, 40, 1385)
         Escrito(f.PictureBox11.Image, f.DateTimePicker1.Text, f.DateTimePicker1.Font, 750, 1385)
+        Assert.Equal(Color.Red.ToArgb(), Pixel(5 + 2, 1385 + 2).ToArgb())
 
         Dim carpeta = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
         IO.Directory.CreateDirectory(carpeta)
