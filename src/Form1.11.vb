@@ -374,15 +374,15 @@ Partial Public Class Form1
                 If ToolStripMenuItem24.Checked = True Then
                     ' The legend has 26 entries per column, spaced 150 px across and 50 px down.
                     ' Example: i = 30 sits at x 175, y 225.
-                    graf.FillRectangle(New SolidBrush(cordmc(i)), 25 + 150 * (i \ 26), 25 + i Mod 26 * 50, 25, 25)
+                    graf.FillRectangle(New SolidBrush(cordmc(i)), 25 + 150 * (i \ 26), 25 + (i Mod 26) * 50, 25, 25)
                 End If
-                graf.DrawRectangle(Pens.Black, 25 + 150 * (i \ 26), 25 + i Mod 26 * 50, 25, 25)
+                graf.DrawRectangle(Pens.Black, 25 + 150 * (i \ 26), 25 + (i Mod 26) * 50, 25, 25)
                 ' Every pattern colour must exist in dmc; otherwise IndexOf gives -1.
-                graf.DrawString(dmcn(Array.IndexOf((dmc), (cordmc(i)))), fa.Font, Brushes.Black, 50 + 150 * Int(i / 26), 28 + i Mod 26 * 50)
+                graf.DrawString(dmcn(Array.IndexOf((dmc), (cordmc(i)))), fa.Font, Brushes.Black, 50 + 150 * Int(i / 26), 28 + (i Mod 26) * 50)
                 ' 0.88 cm of thread per stitch, shown in metres to two decimals. Example: 500
                 ' stitches gives 4.4 m.
-                graf.DrawString(CStr((CInt(hm(i) * 0.88) / 100)) & " m.", Label8.Font, Brushes.Black, 100 + 150 * Int(i / 26), 19 + i Mod 26 * 50)
-                graf.DrawString(CStr(hm(i)) & " ptos", Label8.Font, Brushes.Black, 100 + 150 * Int(i / 26), 45 + i Mod 26 * 50)
+                graf.DrawString(CStr((CInt(hm(i) * 0.88) / 100)) & " m.", Label8.Font, Brushes.Black, 100 + 150 * Int(i / 26), 19 + (i Mod 26) * 50)
+                graf.DrawString(CStr(hm(i)) & " ptos", Label8.Font, Brushes.Black, 100 + 150 * Int(i / 26), 45 + (i Mod 26) * 50)
                 ' Skeins of 8 m. Example: 1500 stitches is 13.2 m, or 1.65 skeins, shown as "1+3/4
                 ' @".
                 numdmc2 = hm(i) * 0.88 / 100 / 8
@@ -404,19 +404,19 @@ Partial Public Class Form1
                         End If
                     End If
                 End If
-                graf.DrawString(numdmc, Label8.Font, Brushes.Black, 100 + 150 * Int(i / 26), 32 + i Mod 26 * 50)
+                graf.DrawString(numdmc, Label8.Font, Brushes.Black, 100 + 150 * Int(i / 26), 32 + (i Mod 26) * 50)
                 If cordmc(i).a <> 0 Then
 
                     If ToolStripMenuItem23.Checked = True Then
                         If ToolStripMenuItem24.Checked = True Then
                             If CInt(cordmc(i).R) + CInt(cordmc(i).G) + CInt(cordmc(i).B) > 402 Then
-                                graf.DrawImage(ImageList1.Images(i * 2), 25 + 150 * (i \ 26), 25 + i Mod 26 * 50)
+                                graf.DrawImage(ImageList1.Images(i * 2), 25 + 150 * (i \ 26), 25 + (i Mod 26) * 50)
                             Else
-                                graf.DrawImage(ImageList1.Images(i * 2 + 1), 25 + 150 * (i \ 26), 25 + i Mod 26 * 50)
+                                graf.DrawImage(ImageList1.Images(i * 2 + 1), 25 + 150 * (i \ 26), 25 + (i Mod 26) * 50)
 
                             End If
                         Else
-                            graf.DrawImage(ImageList1.Images(i * 2), 25 + 150 * (i \ 26), 25 + i Mod 26 * 50)
+                            graf.DrawImage(ImageList1.Images(i * 2), 25 + 150 * (i \ 26), 25 + (i Mod 26) * 50)
                         End If
                     End If
                 End If

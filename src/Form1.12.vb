@@ -177,17 +177,17 @@ Partial Public Class Form1
                 If ToolStripMenuItem24.Checked = True Then
                     ' The legend holds 26 entries per column, with columns 150 px apart and rows
                     ' 50 px apart. Entry 30 goes in column 1, row 4, at (175, 225).
-                    g.FillRectangle(New SolidBrush(CType(dmc_c(j), Color)), CSng(25 + 150 * Int(j / 26)), CSng(25 + j Mod 26 * 50), 25, 25)
+                    g.FillRectangle(New SolidBrush(CType(dmc_c(j), Color)), CSng(25 + 150 * Int(j / 26)), CSng(25 + (j Mod 26) * 50), 25, 25)
                 End If
-                g.DrawRectangle(Pens.Black, CSng(25 + 150 * Int(j / 26)), CSng(25 + j Mod 26 * 50), 25, 25)
+                g.DrawRectangle(Pens.Black, CSng(25 + 150 * Int(j / 26)), CSng(25 + (j Mod 26) * 50), 25, 25)
 
                 ' Every colour used in the pattern must appear in dmc so that a name can be found
                 ' for it.
-                g.DrawString(dmcn(Array.IndexOf(dmc, dmc_c(j))), fa.Font, Brushes.Black, CSng(50 + (150 * Int(j / 26))), CSng(28 + j Mod 26 * 50))
+                g.DrawString(dmcn(Array.IndexOf(dmc, dmc_c(j))), fa.Font, Brushes.Black, CSng(50 + (150 * Int(j / 26))), CSng(28 + (j Mod 26) * 50))
                 ' The stitch count times 0.88 is rounded to whole centimetres before being divided
                 ' into metres. For example, 1000 stitches gives 880, shown as 8.8 m.
-                g.DrawString(CStr(CInt(Contador(j) * 0.88) / 100) & " m.", Me.Label8.Font, Brushes.Black, CSng(100 + (150 * Int(j / 26))), CSng(19 + j Mod 26 * 50))
-                g.DrawString(CStr(Contador(j)) & " ptos", Me.Label8.Font, Brushes.Black, CSng(100 + (150 * Int(j / 26))), CSng(45 + j Mod 26 * 50))
+                g.DrawString(CStr(CInt(Contador(j) * 0.88) / 100) & " m.", Me.Label8.Font, Brushes.Black, CSng(100 + (150 * Int(j / 26))), CSng(19 + (j Mod 26) * 50))
+                g.DrawString(CStr(Contador(j)) & " ptos", Me.Label8.Font, Brushes.Black, CSng(100 + (150 * Int(j / 26))), CSng(45 + (j Mod 26) * 50))
 
                 ' Skeins are 8 m each, and the value rounds up to the next quarter. 1000 stitches
                 ' gives 1.1, shown as "1+1/4 @". A whole value such as 2.0 still prints "2+1/4".
@@ -202,18 +202,18 @@ Partial Public Class Form1
                 ElseIf Madejas > (Int(Madejas) + 0.75) Then
                     txtma = CStr(Int(Madejas) + 1) & " @"
                 End If
-                g.DrawString(txtma, Me.Label8.Font, Brushes.Black, CSng(100 + (150 * Int(j / 26))), CSng(32 + j Mod 26 * 50))
+                g.DrawString(txtma, Me.Label8.Font, Brushes.Black, CSng(100 + (150 * Int(j / 26))), CSng(32 + (j Mod 26) * 50))
 
                 If dmc_c(j).a <> 0 Then
                     If ToolStripMenuItem23.Checked = True Then
                         If ToolStripMenuItem24.Checked = True Then
                             If CInt(dmc_c(j).R) + CInt(dmc_c(j).G) + CInt(dmc_c(j).B) > 402 Then
-                                g.DrawImage(Me.ImageList1.Images(j * 2), CSng(25 + 150 * Int(j / 26)), CSng(25 + j Mod 26 * 50))
+                                g.DrawImage(Me.ImageList1.Images(j * 2), CSng(25 + 150 * Int(j / 26)), CSng(25 + (j Mod 26) * 50))
                             Else
-                                g.DrawImage(Me.ImageList1.Images(j * 2 + 1), CSng(25 + 150 * Int(j / 26)), CSng(25 + j Mod 26 * 50))
+                                g.DrawImage(Me.ImageList1.Images(j * 2 + 1), CSng(25 + 150 * Int(j / 26)), CSng(25 + (j Mod 26) * 50))
                             End If
                         Else
-                            g.DrawImage(Me.ImageList1.Images(j * 2), CSng(25 + 150 * Int(j / 26)), CSng(25 + j Mod 26 * 50))
+                            g.DrawImage(Me.ImageList1.Images(j * 2), CSng(25 + 150 * Int(j / 26)), CSng(25 + (j Mod 26) * 50))
                         End If
 
 

@@ -65,6 +65,26 @@ Public Class Hojas
     End Sub
 
     <Fact>
+    Public Sub HojaDeSignosRedibujadaPorSimbolosYColores()
+        Dim dmc = Carta()
+        Dim partes As New List(Of Object)
+        For i = 0 To 26
+            partes.Add(dmc(i))
+            partes.Add(1)
+        Next
+        AbrirImagen(Bandas(2, partes.ToArray()))
+        f.ToolStripMenuItem12.PerformClick()
+        VerHoja(f.trac.Maximum, 1)
+        f.ToolStripMenuItem24.PerformClick()
+        Escrito(f.PictureBox11.Image, CStr(f.listadmcn.Items(1)), f.fa.Font, 50, 50 + 28)
+        Escrito(f.PictureBox11.Image, CStr(f.listadmcn.Items(26)), f.fa.Font, 150 + 50, 28)
+        f.ToolStripMenuItem24.PerformClick()
+        f.ToolStripMenuItem23.PerformClick()
+        Assert.Equal(dmc(1).ToArgb(), Pixel(37, 50 + 37).ToArgb())
+        Assert.Equal(dmc(26).ToArgb(), Pixel(150 + 37, 37).ToArgb())
+    End Sub
+
+    <Fact>
     Public Sub SimbolosColoresYTamano()
         Dim c = Patron100x120()
         f.ToolStripMenuItem24.PerformClick()
