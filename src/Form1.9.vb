@@ -238,7 +238,9 @@ Partial Public Class Form1
 #End Region
 
 #Region "PictureBox1.MouseEnter, Leave y Move"
-    Private Sub PictureBox1_MouseEnter1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseEnter
+    Private Sub PictureBox1_MouseEnter1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseEnter, PictureBox2.MouseEnter
+        ' Mono sends the wheel to the focused control, so the picture under the pointer takes it.
+        CType(sender, Control).Focus()
     End Sub
 
     Private Sub PictureBox1_MouseLeave1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseLeave

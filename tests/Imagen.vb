@@ -123,10 +123,18 @@ Public Class Imagen
         Assert.Equal(120, f.PictureBox1.Width)
         Assert.Equal(f.PictureBox1.Size, f.PictureBox2.Size)
         Assert.False(f.TamañoRealToolStripMenuItem3.Checked)
-        Llamar("PictureBox1_MouseWheel1", f.PictureBox1, New MouseEventArgs(MouseButtons.None, 0, 0, 0, 120))
-        Assert.Equal(60, f.PictureBox1.Width)
-        Llamar("PictureBox1_MouseWheel1", f.PictureBox1, New MouseEventArgs(MouseButtons.None, 0, 0, 0, -120))
-        Assert.Equal(120, f.PictureBox1.Width)
+        ' Under Mono the wheel goes to the focused control: the picture takes the focus as the pointer enters it.
+        For Each caja In {f.PictureBox1, f.PictureBox2}
+            Evento(caja, "OnMouseEnter", EventArgs.Empty)
+            Application.DoEvents()
+            Assert.True(caja.Focused)
+            Evento(caja, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 0, 0, 120))
+            Assert.Equal(60, f.PictureBox1.Width)
+            Assert.Equal("1X", f.zoom.Text)
+            Evento(caja, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 0, 0, -120))
+            Assert.Equal(120, f.PictureBox2.Width)
+            Assert.Equal("2X", f.zoom.Text)
+        Next
         Llamar("Form1_KeyPress", f, New KeyPressEventArgs("-"c))
         Assert.Equal(60, f.PictureBox1.Width)
         f.AumentarZoomToolStripMenuItem1.PerformClick()

@@ -44,6 +44,11 @@ Public MustInherit Class Ui
         GetType(Form1).GetField(nombre, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, valor)
     End Sub
 
+    ''' <summary>Raises a control's own event through its protected On... method (OnMouseUp, OnEnter...).</summary>
+    Protected Shared Sub Evento(ByVal control As Control, ByVal metodo As String, ByVal args As EventArgs)
+        control.GetType().GetMethod(metodo, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(control, {args})
+    End Sub
+
     ''' <summary>The 447 threads of the chart, in its order.</summary>
     Protected Function Carta() As Color()
         Return CType(Campo("dmc"), Color())
