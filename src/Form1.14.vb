@@ -119,6 +119,10 @@ Partial Public Class Form1
         ' Check events are only acted on after the list has been clicked once.
         chie = True
     End Sub
+    Private Sub listahilos_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles listahilos.MouseUp
+        ' Under Mono a click on a tick box raises MouseUp after ItemChecked, but no Click.
+        If listahilos.HitTest(e.Location).Location = ListViewHitTestLocations.StateImage Then listahilos_Click(sender, e)
+    End Sub
     Private Sub hilos1()
         'Al Marcar un hilo generar la lista de hilos utilizados y que se necesitan
         If chie = False Then Exit Sub

@@ -37,6 +37,33 @@ Public Class Hilos
         Assert.Equal({dmc(5), dmc(300)}, f.ListBox2.Items.Cast(Of Color).ToArray())
     End Sub
 
+    ''' <summary>A click on the item's tick box as Mono raises it: MouseDown, the tick, MouseUp, and no Click.</summary>
+    Private Sub Marcar(ByVal it As ListViewItem)
+        Dim icono = it.GetBounds(ItemBoundsPortion.Icon)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, icono.Left - 8, icono.Bottom - 8, 0)
+        Evento(f.listahilos, "OnMouseDown", e)
+        it.Checked = Not it.Checked
+        Evento(f.listahilos, "OnMouseUp", e)
+    End Sub
+
+    <Fact>
+    Public Sub MarcarConElRatonTrasEntrarEnLaPestana()
+        Dim dmc = Carta()
+        AbrirImagen(Bandas(6, dmc(0), 4, dmc(5), 4, dmc(300), 4))
+        f.Controls.OfType(Of TabControl).Single().SelectedTab = f.Tab14
+        Evento(f.Tab14, "OnEnter", EventArgs.Empty)
+        Marcar(Item(5))
+        Assert.Equal(0, f.ListBox2.Items.Count)
+        Marcar(Item(300))
+        Assert.Equal({dmc(5), dmc(300)}, f.ListBox2.Items.Cast(Of Color).ToArray())
+        Assert.Equal(dmc(300), Patron()(0, 8))
+        Marcar(Item(100))
+        Assert.False(Item(100).Checked)
+        Marcar(Item(0))
+        Marcar(Item(5))
+        Assert.Equal({dmc(0), dmc(300)}, f.ListBox2.Items.Cast(Of Color).ToArray())
+    End Sub
+
     <Fact>
     Public Sub LimitesDeLaSeleccion()
         Dim dmc = Carta()
