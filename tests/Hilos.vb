@@ -49,7 +49,7 @@ Public Class Hilos
     <Fact>
     Public Sub MarcarConElRatonTrasEntrarEnLaPestana()
         Dim dmc = Carta()
-        AbrirImagen(Bandas(6, dmc(0), 4, dmc(5), 4, dmc(300), 4))
+        AbrirHilos(0, 5, 300)
         f.Controls.OfType(Of TabControl).Single().SelectedTab = f.Tab14
         Evento(f.Tab14, "OnEnter", EventArgs.Empty)
         Marcar(Item(5))
