@@ -119,7 +119,7 @@ Partial Public Class Form1
                     If t = 0 Then
 
                         If hh Mod 10 = 0 Then
-                            g.DrawString(hh, Label8.Font, Brushes.Black, CInt((s * 25) * re - 5 * Len(CStr(s + (trac.Value - 1) * 37))), -15)
+                            g.DrawString(hh, Label8.Font, Brushes.Black, CInt((s * 25) * re - 5 * Len(CStr(hh))), -15)
                         End If
 
                     End If
@@ -138,7 +138,9 @@ Partial Public Class Form1
                     g.ScaleTransform(re, re)
 
                     If ToolStripMenuItem24.Checked = True Then
-                        g.FillRectangle(New SolidBrush(imagenpatron(hh, ii)), (s * 25), (t * 25), 25, 25)
+                        Using pincel As New SolidBrush(imagenpatron(hh, ii))
+                            g.FillRectangle(pincel, (s * 25), (t * 25), 25, 25)
+                        End Using
                     End If
 
                     dib(hh, ii, s, t, g, p)
@@ -277,6 +279,7 @@ Partial Public Class Form1
         If DateTimePicker1.Enabled = True Then
             g.DrawString(DateTimePicker1.Text, DateTimePicker1.Font, Brushes.Black, 750, 1385)
         End If
+        g.Dispose()
 
         If trac.Value = trac.Maximum Then
             Label1.Text = "Guardando Hoja de signos..."

@@ -153,7 +153,9 @@ Partial Public Class Form1
         ' The 200 px extra is the 100 px margin that offsets every stitch below.
         nuevaimagen = New Bitmap(PictureBox4.Image.Width * hilo2 + 200, PictureBox4.Image.Height * hilo2 + 200)
         imagenhilo = New Bitmap(PictureBox17.Image)
+        Dim anterior As Image = PictureBox9.Image
         PictureBox9.Image = nuevaimagen
+        If anterior IsNot Nothing Then anterior.Dispose()
         patron = New Bitmap(PictureBox4.Image)
         graf = Graphics.FromImage(PictureBox9.Image)
         ' The fabric image is tiled on a 20 px grid starting at -1. The +10 extra tiles reach past
@@ -175,6 +177,11 @@ Partial Public Class Form1
                 End If
             Next
         Next
+        graf.Dispose()
+        patron.Dispose()
+        imagenhilo.Dispose()
+        puntada.Dispose()
+        Array.ForEach(bordador, Sub(tono) tono.Dispose())
         Barra.Value = 0
         Label1.Text = "Terminado"
         Timer1.Start()
@@ -237,7 +244,9 @@ Partial Public Class Form1
         Dim numdmc2 As Single
         dibu = New Bitmap(PictureBox4.Image)
         dibu2 = New Bitmap(1043, 1475)
+        Dim anterior As Image = PictureBox11.Image
         PictureBox11.Image = dibu2
+        If anterior IsNot Nothing Then anterior.Dispose()
         graf = Graphics.FromImage(PictureBox11.Image)
         ' The origin moves to the grid corner, leaving a 59x50 margin for row and column numbers.
         ' The fill starts at the negative offset so the margin is white too.
@@ -315,7 +324,7 @@ Partial Public Class Form1
                     ' Numbers are the 0-based stitch index, printed every 10th column along the
                     ' top and every 10th row at the left.
                     If j = 0 Then
-                        If y Mod 10 = 0 Then graf.DrawString(y, Label8.Font, Brushes.Black, CInt(i * 25 * por - 5 * Len(CStr(i + (trac.Value - 1) * 37))), -15)
+                        If y Mod 10 = 0 Then graf.DrawString(y, Label8.Font, Brushes.Black, CInt(i * 25 * por - 5 * Len(CStr(y))), -15)
                     End If
                     If i = 0 Then
                         If x Mod 10 = 0 Then graf.DrawString(x, Label8.Font, Brushes.Black, -25, CInt(j * 25 * por - 7))
@@ -325,7 +334,9 @@ Partial Public Class Form1
                     ' across cells.
                     graf.ScaleTransform(por, por)
                     If ToolStripMenuItem24.Checked = True Then
-                        graf.FillRectangle(New SolidBrush(imagenpatron(y, x)), i * 25, j * 25, 25, 25)
+                        Using pincel As New SolidBrush(imagenpatron(y, x))
+                            graf.FillRectangle(pincel, i * 25, j * 25, 25, 25)
+                        End Using
                     End If
                     dib(y, x, i, j, graf, pluma2)
                     If imagenpatron(y, x).A <> 0 Then
@@ -446,6 +457,8 @@ Partial Public Class Form1
         If DateTimePicker1.Enabled Then
             graf.DrawString(DateTimePicker1.Text, DateTimePicker1.Font, Brushes.Black, 750, dibu2.Height - 90)
         End If
+        graf.Dispose()
+        dibu.Dispose()
         PictureBox11.Refresh()
     End Sub
 

@@ -13,7 +13,9 @@ Partial Public Class Form1
         End If
         Dim imagenpart As New Bitmap(PictureBox4.Image)
         Dim bmp As New Bitmap(1043, 1475)
+        Dim anterior As Image = PictureBox11.Image
         PictureBox11.Image = bmp
+        If anterior IsNot Nothing Then anterior.Dispose()
         Dim g As Graphics = Graphics.FromImage(PictureBox11.Image)
         ' The offset leaves margins for the numbers and the header. The white fill starts at the
         ' negative offset so it covers the whole bitmap.
@@ -102,7 +104,7 @@ Partial Public Class Form1
 
                     If j = 0 Then
                         If i_Color Mod 10 = 0 Then
-                            g.DrawString(CStr(i_Color), Me.Label8.Font, Brushes.Black, CInt(i * 25 * esc - (5 * Len(CStr(i + ((trac.Value - 1) * 37))))), -15)
+                            g.DrawString(CStr(i_Color), Me.Label8.Font, Brushes.Black, CInt(i * 25 * esc - (5 * Len(CStr(i_Color)))), -15)
                         End If
                     End If
                     If i = 0 Then
@@ -114,7 +116,11 @@ Partial Public Class Form1
                     ' row and column numbers stay in unscaled coordinates. Keep this call and the
                     ' inverse call paired.
                     g.ScaleTransform(esc, esc)
-                    If Me.ToolStripMenuItem24.Checked = True Then g.FillRectangle(New SolidBrush(Me.imagenpatron(i_Color, l2)), i * 25, j * 25, 25, 25)
+                    If Me.ToolStripMenuItem24.Checked = True Then
+                        Using pincel As New SolidBrush(Me.imagenpatron(i_Color, l2))
+                            g.FillRectangle(pincel, i * 25, j * 25, 25, 25)
+                        End Using
+                    End If
                     dib(i_Color, l2, i, j, g, c)
 
                     If Not imagenpatron(i_Color, l2).A = 0 Then
@@ -248,6 +254,8 @@ Partial Public Class Form1
         If Me.DateTimePicker1.Enabled = True Then
             g.DrawString(Me.DateTimePicker1.Text, Me.DateTimePicker1.Font, Brushes.Black, 750, bmp.Height - 90)
         End If
+        g.Dispose()
+        imagenpart.Dispose()
         PictureBox11.Refresh()
     End Sub
 

@@ -6,7 +6,9 @@ Partial Public Class Form1
 
         Dim bmp As New Bitmap(PictureBox4.Image)
         Dim bit As New Bitmap(1043, 1475)
+        Dim anterior As Image = PictureBox11.Image
         PictureBox11.Image = bit
+        If anterior IsNot Nothing Then anterior.Dispose()
 
         Dim g As Graphics = Graphics.FromImage(PictureBox11.Image)
         ' Leaves a 59 by 50 px margin for the rulers, which are drawn at negative offsets.
@@ -121,7 +123,9 @@ Partial Public Class Form1
                     g.ScaleTransform(escala, escala)
 
                     If ToolStripMenuItem24.Checked = True Then
-                        g.FillRectangle(New SolidBrush(imagenpatron(x, y)), i * 25, j * 25, 25, 25)
+                        Using pincel As New SolidBrush(imagenpatron(x, y))
+                            g.FillRectangle(pincel, i * 25, j * 25, 25, 25)
+                        End Using
                     End If
                     dib(x, y, i, j, g, grp)
                     indice = Array.IndexOf(tabla, imagenpatron(x, y))
@@ -244,6 +248,8 @@ Partial Public Class Form1
         If DateTimePicker1.Enabled = True Then
             g.DrawString(DateTimePicker1.Text, DateTimePicker1.Font, Brushes.Black, 750, bit.Height - 90)
         End If
+        g.Dispose()
+        bmp.Dispose()
         PictureBox11.Refresh()
 
         ' The label is set after drawing, and the legend page gets its own title.
@@ -315,7 +321,9 @@ Partial Public Class Form1
         Me.Cursor = Cursors.WaitCursor
         Dim bmp As New Bitmap(PictureBox4.Image)
         Dim bit As New Bitmap(1043, 1475)
+        Dim anterior As Image = PictureBox11.Image
         PictureBox11.Image = bit
+        If anterior IsNot Nothing Then anterior.Dispose()
 
         Dim g As Graphics = Graphics.FromImage(PictureBox11.Image)
 
@@ -407,7 +415,9 @@ Partial Public Class Form1
                 g.ScaleTransform(escala, escala)
 
                 If ToolStripMenuItem24.Checked = True Then
-                    g.FillRectangle(New SolidBrush(imagenpatron(x, y)), i * 25, j * 25, 25, 25)
+                    Using pincel As New SolidBrush(imagenpatron(x, y))
+                        g.FillRectangle(pincel, i * 25, j * 25, 25, 25)
+                    End Using
                 End If
                 dib(x, y, i, j, g, grp)
                 If imagenpatron(x, y).A = 0 Then 'entrecuadrado =0 ? vacio
@@ -449,6 +459,8 @@ Partial Public Class Form1
         If DateTimePicker1.Enabled = True Then
             g.DrawString(DateTimePicker1.Text, DateTimePicker1.Font, Brushes.Black, 750, bit.Height - 90)
         End If
+        g.Dispose()
+        bmp.Dispose()
         PictureBox11.Refresh()
         Label6.Text = "Hoja " + trac.Value.ToString + "." + (-tracv.Value).ToString
         Me.Cursor = Cursors.Arrow

@@ -105,6 +105,9 @@ Partial Public Class Form1
                 listahilos.Items.Insert(0, listahilos2(i))
                 listahilos.Items(0).ImageIndex = listahilos6(i)
                 listahilos.Items(0).Checked = listahilos8(i)
+                If listahilos6(i) = 0 Then
+                    listahilos.Items(0).ForeColor = Color.LightGray
+                End If
             Next
 
 
@@ -137,15 +140,21 @@ Partial Public Class Form1
             End If
         Next
 
+        wi.Dispose()
         ' 3150 / 7 = 450 rows of 7 px, room for every one of the 447 chart colours.
+        Dim anterior As Image = carta2.Image
         carta2.Image = New Bitmap(34, 3150)
+        If anterior IsNot Nothing Then anterior.Dispose()
         Dim grxcarta2 As Graphics = Graphics.FromImage(carta2.Image)
         For x = 0 To ListBox2.Items.Count - 1
-            grxcarta2.FillRectangle(New SolidBrush(ListBox2.Items(x)), 0, x * 7, 33, 7)
+            Using pincel As New SolidBrush(ListBox2.Items(x))
+                grxcarta2.FillRectangle(pincel, 0, x * 7, 33, 7)
+            End Using
             ' A white frame, then a black frame offset by 1 px.
             grxcarta2.DrawRectangle(Pens.White, 0, x * 7, 32, 7)
             grxcarta2.DrawRectangle(Pens.Black, 1, x * 7 + 1, 32, 7)
         Next
+        grxcarta2.Dispose()
         ' Shrinks the control to the filled rows plus 2 px, e.g. 10 threads give 72 px.
         carta2.Height = ListBox2.Items.Count * 7 + 2
 
@@ -356,6 +365,9 @@ ini:        Dim i As Integer
                 listahilos.Items.Insert(0, listahilos2(i))
                 listahilos.Items(0).ImageIndex = listahilos6(i)
                 listahilos.Items(0).Checked = listahilos8(i)
+                If listahilos6(i) = 0 Then
+                    listahilos.Items(0).ForeColor = Color.LightGray
+                End If
             Next
 
 
@@ -389,6 +401,9 @@ ini:        Dim i As Integer
                 listahilos.Items.Insert(0, listahilos2(i))
                 listahilos.Items(0).ImageIndex = listahilos6(i)
                 listahilos.Items(0).Checked = listahilos8(i)
+                If listahilos6(i) = 0 Then
+                    listahilos.Items(0).ForeColor = Color.LightGray
+                End If
             Next
             chie = True
         End If

@@ -164,6 +164,9 @@ Partial Public Class Form1
             listahilos.Items.Insert(0, nombres2(i))
             listahilos.Items(0).ImageIndex = indices2(i)
             listahilos.Items(0).Checked = activos2(i)
+            If indices2(i) = 0 Then
+                listahilos.Items(0).ForeColor = Color.LightGray
+            End If
         Next
 
         chie = True

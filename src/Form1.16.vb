@@ -216,7 +216,9 @@ Partial Public Class Form1
             ' at that 100 px offset.
             Dim copia As New Bitmap(PictureBox4.Image.Width * res + 200, PictureBox4.Image.Height * res + 200)
             Dim copiademifondo As New Bitmap(PictureBox17.Image)
+            Dim anterior As Image = PictureBox9.Image
             PictureBox9.Image = copia
+            If anterior IsNot Nothing Then anterior.Dispose()
             Dim copiamipatron As New Bitmap(PictureBox4.Image)
             Dim oG As Graphics
             oG = Graphics.FromImage(PictureBox9.Image)
@@ -236,6 +238,11 @@ Partial Public Class Form1
                     End If
                 Next
             Next
+            oG.Dispose()
+            copiamipatron.Dispose()
+            copiademifondo.Dispose()
+            copiademipatron.Dispose()
+            Array.ForEach(tonos, Sub(tono) tono.Dispose())
             Barra.Value = 0
             Label1.Text = "Terminado"
             Timer1.Start()
@@ -297,7 +304,7 @@ eee:
     End Sub
 
     Private Sub ColorDeTelaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorDeTelaToolStripMenuItem.Click
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         Dim coloraño As Color = ColorDialog1.Color
         ' Starts from the PictureBox19 base every time, so repeated colour changes do not
@@ -323,7 +330,9 @@ eee:
             Next
         Next
         ' The recoloured fabric becomes the tile that bordado draws from.
+        Dim anterior As Image = PictureBox17.Image
         PictureBox17.Image = copia
+        anterior.Dispose()
         bordado()
 
     End Sub

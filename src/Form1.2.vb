@@ -74,7 +74,7 @@ Partial Public Class Form1
                     ' Shrinks the step so that w × h × (fa × step)² lands on 18,000,000. Example:
                     ' a 1000×1000 image with fa = 4 gives 64,000,000, which is over the cap, so
                     ' the step becomes √18 / 4 ≈ 1.06.
-                    If PictureBox3.Image.Width * PictureBox3.Image.Height * (2 * opz) ^ 2 > 18000000 Then
+                    If PictureBox3.Image.Width * PictureBox3.Image.Height * (op * opz) ^ 2 > 18000000 Then
                         op = Math.Sqrt(18000000 / PictureBox3.Image.Width / PictureBox3.Image.Height) / opz
                     End If
                     zoom3("Ampliando la imagen base...", PictureBox3, PictureBox1, op, Me.Panel1, Me.hs, Me.vs, -1, -1)

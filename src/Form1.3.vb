@@ -30,14 +30,18 @@ Partial Public Class Form1
         If imageno.Equals(PictureBox3) Then
             For w = 0 To imageno.Image.Width - 1
                 For z = 0 To imageno.Image.Height - 1
-                    g.FillRectangle(New SolidBrush(imageninicial(w, z)), w, z, 1, 1)
+                    Using pincel As New SolidBrush(imageninicial(w, z))
+                        g.FillRectangle(pincel, w, z, 1, 1)
+                    End Using
                 Next
                 Barra.Value = w
             Next
         ElseIf imagenpatron.Length > 0 Then
             For w = 0 To imageno.Image.Width - 1
                 For z = 0 To imageno.Image.Height - 1
-                    g.FillRectangle(New SolidBrush(imagenpatron(w, z)), w, z, 1, 1)
+                    Using pincel As New SolidBrush(imagenpatron(w, z))
+                        g.FillRectangle(pincel, w, z, 1, 1)
+                    End Using
                 Next
                 Barra.Value = w
             Next
@@ -69,22 +73,21 @@ Partial Public Class Form1
             ' Puts the zoomed point (x, y) at the centre of the panel.
             imagenm.Location = New Point(Int(-x + (panel.Width / 2) - 1), Int(-y + (panel.Height / 2) - 1))
             If imagenm.Width > (panel.Width - 2) Then
-                h.Minimum = (panel.Width - 2) - (2 * x)
+                h.Minimum = (panel.Width - 2) - (imagenm.Width)
                 h.Enabled = True
             Else
                 h.Enabled = False
             End If
             If imagenm.Height > (panel.Height - 2) Then
-                v.Minimum = (panel.Height - 2) - (2 * y)
+                v.Minimum = (panel.Height - 2) - (imagenm.Height)
                 v.Enabled = True
             Else
                 v.Enabled = False
             End If
         End If
-        ' Starting halfway matches the location set above in both branches, so the bars reflect
-        ' the current offset.
-        h.Value = Int(h.Minimum / 2)
-        v.Value = Int(v.Minimum / 2)
+        ' The bars start at the offset set above, kept within their range, so they reflect it.
+        h.Value = Math.Max(h.Minimum, Math.Min(0, imagenm.Left))
+        v.Value = Math.Max(v.Minimum, Math.Min(0, imagenm.Top))
         Barra.Value = 0
         Me.Cursor = Cursors.Arrow
         g.Dispose()
@@ -108,14 +111,18 @@ Partial Public Class Form1
         If imageno.Equals(PictureBox3) Then
             For w = 0 To imageno.Image.Width - 1
                 For z = 0 To imageno.Image.Height - 1
-                    g.FillRectangle(New SolidBrush(imageninicial(w, z)), w, z, 1, 1)
+                    Using pincel As New SolidBrush(imageninicial(w, z))
+                        g.FillRectangle(pincel, w, z, 1, 1)
+                    End Using
                 Next
                 Barra.Value = w
             Next
         Else
             For w = 0 To imageno.Image.Width - 1
                 For z = 0 To imageno.Image.Height - 1
-                    g.FillRectangle(New SolidBrush(imagenpatron(w, z)), w, z, 1, 1)
+                    Using pincel As New SolidBrush(imagenpatron(w, z))
+                        g.FillRectangle(pincel, w, z, 1, 1)
+                    End Using
                 Next
                 Barra.Value = w
             Next
@@ -124,6 +131,7 @@ Partial Public Class Form1
         imagenm.Height = imagenm.Image.Height
         Barra.Value = 0
         Me.Cursor = Cursors.Arrow
+        g.Dispose()
     End Sub
 
 End Class

@@ -92,9 +92,9 @@ Partial Public Class Form1
                 patg(i) = imar(i * numcolores / (n - 1)).g
                 patb(i) = imar(i * numcolores / (n - 1)).b
                 If imar(i * numcolores / (n - 1)).a <> 0 Then
-                    paten(n - 1) = dmcn(Array.IndexOf(Of Color)(dmc, Color.FromArgb(imar(i * numcolores / (n - 1)).r, imar(i * numcolores / (n - 1)).g, imar(i * numcolores / (n - 1)).b)))
+                    paten(i) = dmcn(Array.IndexOf(Of Color)(dmc, Color.FromArgb(imar(i * numcolores / (n - 1)).r, imar(i * numcolores / (n - 1)).g, imar(i * numcolores / (n - 1)).b)))
                 Else
-                    paten(n - 1) = "Transp"
+                    paten(i) = "Transp"
                 End If
             Next
         End If
@@ -189,6 +189,7 @@ Partial Public Class Form1
             grafica7.DrawRectangle(Pens.White, 0, iu * 7, 32, 7)
             grafica7.DrawRectangle(Pens.Black, 1, iu * 7 + 1, 32, 7)
         Next
+        grafica7.Dispose()
         Label3.Text = ListBox2.Items.Count
         If transparencia Then
             Label3.Text = Label3.Text & " + T"
@@ -288,7 +289,9 @@ Partial Public Class Form1
                 ' The scale is applied only around the cell drawing, so cell pi lands at pi * 25 *
                 ' facti pixels, matching the unscaled labels.
                 cargraf.ScaleTransform(facti, facti)
-                cargraf.FillRectangle(New SolidBrush(imagenpatron(pi, pj)), pi * 25, pj * 25, 25, 25)
+                Using pincel As New SolidBrush(imagenpatron(pi, pj))
+                    cargraf.FillRectangle(pincel, pi * 25, pj * 25, 25, 25)
+                End Using
                 ' A nonzero alpha converts to True, so transparent cells get a colour fill but no
                 ' symbol.
                 If imagenpatron(pi, pj).A Then
@@ -360,19 +363,20 @@ Partial Public Class Form1
         miniataur = Graphics.FromImage(PictureBox12.Image)
         'hacemos lo mismo que ocurra en la carta de colores
         Dim cimi2 As Integer
-        ' The thumbnail has one pixel per stitch, so lines drawn every 37 / facti pixels mark
-        ' sheet edges across and every 55 / facti pixels mark them down.
-        For cimi2 = 0 To PictureBox12.Image.Width - 1 Step CInt(37 / facti)
+        ' The thumbnail has one pixel per stitch, so lines drawn every numfilas pixels mark
+        ' sheet edges across and every numcolumnas pixels mark them down.
+        For cimi2 = 0 To PictureBox12.Image.Width - 1 Step numfilas
             miniataur.DrawLine(Pens.White, cimi2, 0, cimi2, PictureBox12.Image.Height - 1)
             miniataur.DrawLine(Pens.Black, cimi2 + 1, 0, cimi2 + 1, PictureBox12.Image.Height - 1)
         Next
         'para colores
         'hacemos lo mismo que ocurra en la carta de colores
         Dim cimi3 As Integer
-        For cimi3 = 0 To PictureBox12.Image.Height - 1 Step CInt(55 / facti)
+        For cimi3 = 0 To PictureBox12.Image.Height - 1 Step numcolumnas
             miniataur.DrawLine(Pens.White, 0, cimi3, PictureBox12.Image.Width - 1, cimi3)
             miniataur.DrawLine(Pens.Black, 0, cimi3 + 1, PictureBox12.Image.Width - 1, cimi3 + 1)
         Next
+        miniataur.Dispose()
         PictureBox11.Dock = DockStyle.None
         PictureBox11.Location = New Point(Int((-PictureBox11.Width + Panel3.Width) / 2), Int((-PictureBox11.Height + Panel3.Height) / 2))
         PictureBox11.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
@@ -407,6 +411,7 @@ Partial Public Class Form1
         cargraf.DrawImage(PictureBox18.Image, 780, -38)
         cargraf.DrawString("www.puntocruz.example", Label8.Font, Brushes.Black, 810, -29)
         cargraf.DrawString("Hoja 1.1", Label8.Font, Brushes.Black, 0, -29)
+        cargraf.Dispose()
         ' The current sheet's origin in cells is scaled by the displayed-to-real thumbnail size to
         ' place the Label7 marker.
         Label7.Location = New Point((trac.Value - 1) * numfilas * (PictureBox12.Width) / PictureBox12.Image.Width + PictureBox12.Location.X, (0 - tracv.Value - 1) * numcolumnas * (PictureBox12.Height) / PictureBox12.Image.Height + PictureBox12.Location.Y)

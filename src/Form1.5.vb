@@ -174,7 +174,9 @@ Partial Public Class Form1
                 If j = 0 AndAlso i Mod 10 = 0 Then g.DrawString(i + (trac.Value - 1) * espaciadoa, Label8.Font, Brushes.Black, CInt(i * 25 * zoom - 5 * Len(CStr(i + (trac.Value - 1) * 37))), -15)
                 If i = 0 AndAlso j Mod 10 = 0 Then g.DrawString(j + (0 - tracv.Value - 1) * espaciadoh, Label8.Font, Brushes.Black, -25, CInt(j * 25 * zoom - 7))
                 g.ScaleTransform(zoom, zoom)
-                g.FillRectangle(New SolidBrush(imagenpatron(i, j)), i * 25, j * 25, 25, 25)
+                Using pincel As New SolidBrush(imagenpatron(i, j))
+                    g.FillRectangle(pincel, i * 25, j * 25, 25, 25)
+                End Using
                 dib(i, j, i, j, g, Pens.White)
                 ' The colour's position among the distinct colours picks its pair of symbols in
                 ' ImageList1. ImageList1 must therefore hold two images per distinct colour.
@@ -249,6 +251,7 @@ Partial Public Class Form1
             g2.DrawLine(Pens.White, 0, i, PictureBox12.Image.Width - 1, i)
             g2.DrawLine(Pens.Black, 0, i + 1, PictureBox12.Image.Width - 1, i + 1)
         Next
+        g2.Dispose()
 
         PictureBox11.Dock = DockStyle.None
         PictureBox11.Location = New Point((Int((0 - PictureBox11.Width + Panel3.Width) / 2)), (Int((0 - PictureBox11.Height + Panel3.Height) / 2)))
@@ -286,6 +289,7 @@ Partial Public Class Form1
         g.DrawImage(PictureBox18.Image, 780, -38)
         g.DrawString("www.patrones.example", Label8.Font, Brushes.Black, 810, -29)
         g.DrawString("Hoja 1.1", Label8.Font, Brushes.Black, 0, -29)
+        g.Dispose()
         ' This converts the sheet's pixel offset into overview coordinates. With a 436 px image
         ' shown 218 wide, sheet column 2 starts 37 × 0.5 = 18.5 px in.
         Label7.Location = New Point((trac.Value - 1) * espaciadoa * PictureBox12.Width / PictureBox12.Image.Width + PictureBox12.Location.X, (0 - tracv.Value - 1) * espaciadoh * PictureBox12.Height / PictureBox12.Image.Height + PictureBox12.Location.Y)

@@ -67,6 +67,9 @@ Partial Public Class Form1
                 grafico = Graphics.FromImage(PictureBox3.Image)
                 ventana = New Rectangle(0, 0, tamano, tamano2)
                 grafico.DrawImage(imagen, ventana)
+                grafico.Dispose()
+                ' The file's own bitmap is released, so the file is no longer held open.
+                imagen.Dispose()
                 ' From here on, imagen is the reduced bitmap. So imageninicial and every later
                 ' loop over PictureBox3.Image use the same width and height.
                 imagen = PictureBox3.Image
@@ -412,13 +415,16 @@ Partial Public Class Form1
 
             For x = 0 To ListBox1.Items.Count - 1
 
-                grafico3.FillRectangle(New SolidBrush(ListBox1.Items(x)), 0, x * 7, 33, 7)
+                Using pincel As New SolidBrush(ListBox1.Items(x))
+                    grafico3.FillRectangle(pincel, 0, x * 7, 33, 7)
+                End Using
                 ' The white outline and the black one shifted by one pixel give each swatch a
                 ' double border.
                 grafico3.DrawRectangle(Pens.White, 0, x * 7, 32, 7)
                 grafico3.DrawRectangle(Pens.Black, 1, x * 7 + 1, 32, 7)
 
             Next
+            grafico3.Dispose()
 
 
             PictureBox1.Image = imagenbase

@@ -26,6 +26,7 @@ Partial Public Class Form1
 
         Dim g As Graphics = Graphics.FromImage(PictureBox3.Image)
         g.DrawString(Form3.Label1.Text, Form3.Label1.Font, Brushes.Black, 0, 0)
+        g.Dispose()
 
         brillo = 0
         contraste = 0
@@ -320,10 +321,13 @@ Partial Public Class Form1
         For i = 0 To ListBox1.Items.Count - 1
             ' The swatch is filled 33 pixels wide. A white outline and a black outline offset by
             ' one pixel are drawn over it.
-            g1.FillRectangle(New SolidBrush(ListBox1.Items(i)), 0, i * 7, 33, 7)
+            Using pincel As New SolidBrush(ListBox1.Items(i))
+                g1.FillRectangle(pincel, 0, i * 7, 33, 7)
+            End Using
             g1.DrawRectangle(Pens.White, 0, i * 7, 32, 7)
             g1.DrawRectangle(Pens.Black, 1, i * 7 + 1, 32, 7)
         Next
+        g1.Dispose()
         PictureBox1.Image = mapa
         PictureBox1.Enabled = True
         PictureBox1.Visible = True

@@ -299,12 +299,15 @@ Partial Public Class Form1
         Dim gra As Graphics = Graphics.FromImage(carta1.Image)
         carta1.Height = ListBox1.Items.Count * 7 + 2
         For i = 0 To ListBox1.Items.Count - 1
-            gra.FillRectangle(New SolidBrush(ListBox1.Items(i)), 0, i * 7, 33, 7)
+            Using pincel As New SolidBrush(ListBox1.Items(i))
+                gra.FillRectangle(pincel, 0, i * 7, 33, 7)
+            End Using
             ' A white outline and then a black one offset by one pixel give each swatch a raised
             ' edge.
             gra.DrawRectangle(Pens.White, 0, i * 7, 32, 7)
             gra.DrawRectangle(Pens.Black, 1, i * 7 + 1, 32, 7)
         Next i
+        gra.Dispose()
 
         'Ponemos la imagen cuantificada en PictureBox3
         PictureBox1.Image = refe
@@ -519,7 +522,7 @@ parar:
                 ' The zoomed base image is kept to at most 18,000,000 pixels. Example: a 3000x2000
                 ' image at factor 1 would reach 24,000,000 when doubled, so the step becomes
                 ' sqrt(3), about 1.73.
-                If PictureBox3.Image.Width * PictureBox3.Image.Height * (2 * x) ^ 2 > 18000000 Then
+                If PictureBox3.Image.Width * PictureBox3.Image.Height * (intrate * x) ^ 2 > 18000000 Then
                     intrate = Math.Sqrt(18000000 / PictureBox3.Image.Width / PictureBox3.Image.Height) / x
                 End If
                 zoom3("Ampliando la imagen base...", PictureBox3, PictureBox1, intrate, Panel1, hs, vs, 0 - 1, 0 - 1)
@@ -565,10 +568,13 @@ parar:
             Next i
             ListBox2.Items.RemoveAt(Int(e.Y / 7))
             For i = 0 To ListBox2.Items.Count - 1
-                g.FillRectangle(New SolidBrush(ListBox2.Items(i)), 0, i * 7, 33, 7)
+                Using pincel As New SolidBrush(ListBox2.Items(i))
+                    g.FillRectangle(pincel, 0, i * 7, 33, 7)
+                End Using
                 g.DrawRectangle(Pens.White, 0, i * 7, 32, 7)
                 g.DrawRectangle(Pens.Black, 1, i * 7 + 1, 32, 7)
             Next i
+            g.Dispose()
             carta2.Height = ListBox2.Items.Count * 7 + 2
             ' The pattern is rebuilt after each removal.
             patronp()
@@ -643,8 +649,10 @@ parar:
                 End If
             Else
                 Me.Cursor = Cursors.Arrow
-                ' Unchecking here fires this handler again, which runs the hide branch.
+                ' Unchecking here fires this handler again, which runs the hide branch and
+                ' leaves the logo hidden.
                 CheckBox4.Checked = False
+                Exit Sub
             End If
             PictureBox8.Visible = True
         Else

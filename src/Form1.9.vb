@@ -196,6 +196,7 @@ Partial Public Class Form1
                     h = New Bitmap(PictureBox1.Image)
                     ' e.X and e.Y are read directly as pixel coordinates of the image.
                     c = h.GetPixel(e.X, e.Y)
+                    h.Dispose()
                     ' If the colour is not in the palette, the loop ends with i equal to Count.
                     ' With an empty palette it does not run, i is 0, and the colour is added.
                     For i = 0 To ListBox2.Items.Count - 1
@@ -215,16 +216,21 @@ Partial Public Class Form1
                         Next
                         ' The 3150 px height leaves room for 450 rows of 7 px, more than the
                         ' 153-colour cap.
+                        Dim anterior As Image = carta2.Image
                         carta2.Image = New Bitmap(34, 3150)
+                        If anterior IsNot Nothing Then anterior.Dispose()
                         g = Graphics.FromImage(carta2.Image)
                         For i = 0 To ListBox2.Items.Count - 1
                             ' Each colour takes a 7 px row, so i = 2 starts at y = 14. The white
                             ' outline followed by a black one shifted by 1 px gives each swatch a
                             ' raised edge.
-                            g.FillRectangle(New SolidBrush(ListBox2.Items.Item(i)), 0, i * 7, 33, 7)
+                            Using pincel As New SolidBrush(ListBox2.Items.Item(i))
+                                g.FillRectangle(pincel, 0, i * 7, 33, 7)
+                            End Using
                             g.DrawRectangle(Pens.White, 0, i * 7, 32, 7)
                             g.DrawRectangle(Pens.Black, 1, i * 7 + 1, 32, 7)
                         Next
+                        g.Dispose()
                         ' The height is Count * 7 + 2 so the last black outline, whose bottom edge
                         ' is at y = Count * 7 + 1, stays visible.
                         carta2.Height = ListBox2.Items.Count * 7 + 2
@@ -281,8 +287,8 @@ Partial Public Class Form1
                 ' despite floating-point error.
                 If CInt(PictureBox3.Image.Width * PictureBox3.Image.Height * r ^ 2) = 18000000 Then 'Tamaño limite
                     Exit Sub
-                ElseIf PictureBox3.Image.Width * PictureBox3.Image.Height * (2 * r) ^ 2 > 18000000 Then
-                    ' When doubling would pass the cap, the step lands exactly on it. For a 3000 x
+                ElseIf PictureBox3.Image.Width * PictureBox3.Image.Height * (zoomen * r) ^ 2 > 18000000 Then
+                    ' When the step would pass the cap, it lands exactly on it instead. For a 3000 x
                     ' 2000 image at r = 1, zoomen = sqrt(18000000 / 6000000) = about 1.732.
                     zoomen = Math.Sqrt(18000000 / PictureBox3.Image.Width / PictureBox3.Image.Height) / r
                 End If
@@ -338,7 +344,9 @@ Partial Public Class Form1
             If ListBox2.Items.Count > 2 Then
                 ' The bitmap is sized before removal, so one spare row stays at the bottom until
                 ' the height below trims it.
+                Dim anterior As Image = carta2.Image
                 carta2.Image = New Bitmap(34, ListBox2.Items.Count * 7 + 2)
+                If anterior IsNot Nothing Then anterior.Dispose()
                 c = CType(PictureBox2.Image, Bitmap).GetPixel(e.X, e.Y)
                 g = Graphics.FromImage(carta2.Image)
                 For j = 0 To 446
@@ -351,10 +359,13 @@ Partial Public Class Form1
                 ' the list leaves the palette unchanged, but the swatches are still redrawn.
                 ListBox2.Items.Remove(c)
                 For i = 0 To ListBox2.Items.Count - 1
-                    g.FillRectangle(New SolidBrush(ListBox2.Items.Item(i)), 0, i * 7, 33, 7)
+                    Using pincel As New SolidBrush(ListBox2.Items.Item(i))
+                        g.FillRectangle(pincel, 0, i * 7, 33, 7)
+                    End Using
                     g.DrawRectangle(Pens.White, 0, i * 7, 32, 7)
                     g.DrawRectangle(Pens.Black, 1, i * 7 + 1, 32, 7)
                 Next
+                g.Dispose()
                 carta2.Height = ListBox2.Items.Count * 7 + 2
                 patronp()
             End If

@@ -1,7 +1,7 @@
 Public Class Form3
 
     Private Sub TtipoDeLetraToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TtipoDeLetraToolStripMenuItem.Click
-        fuente.ShowDialog()
+        If fuente.ShowDialog() <> DialogResult.OK Then Exit Sub
         texto1.Font = fuente.Font
         Label1.Font = fuente.Font
         ' Redraws only when there is text to draw.

@@ -131,7 +131,9 @@ Public Class Hojas
         Assert.Equal(Color.White.ToArgb(), Pixel(10, 52 * 20 + 10).ToArgb())
         f.mm4.PerformClick()
         Assert.True(f.mm4.Checked)
+        Dim anterior = f.PictureBox9.Image
         f.mm25.PerformClick()
+        Assert.Throws(Of ArgumentException)(Function() anterior.Width)
         Assert.Equal(3, f.trac.Maximum)
         Assert.Equal(-2, f.tracv.Minimum)
         Dim bordado = CType(f.PictureBox9.Image, Bitmap)
@@ -170,6 +172,9 @@ Public Class Hojas
         Assert.False(f.HScrollBar1.Enabled)
         f.ToolStripMenuItem18.PerformClick()
         Assert.Equal(444, f.PictureBox9.Width)
+        f.ToolStripMenuItem12.PerformClick()
+        f.CrearBordado.PerformClick()
+        Assert.Throws(Of ArgumentException)(Function() bordado.Width)
     End Sub
 
     <Fact>

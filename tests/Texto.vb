@@ -34,9 +34,10 @@ Public Class Texto
     End Sub
 
     <Fact>
-    Public Sub AyudaAbreLaPaginaDeLaCarpetaDeTrabajo()
+    Public Sub AyudaAbreLaPaginaDeLaCarpetaDelPrograma()
         f.VerAyudaToolStripMenuItem.PerformClick()
         Assert.True(GalvaTia.My.MyProject.Forms.Form2.Visible)
-        Assert.Contains("<h2>Hilos</h2>", IO.File.ReadAllText(IO.Path.Combine(CurDir(), "Ayuda.html")))
+        Dim carpeta = IO.Path.GetDirectoryName(New Uri(GetType(Form2).Assembly.CodeBase).LocalPath)
+        Assert.Contains("<h2>Hilos</h2>", IO.File.ReadAllText(IO.Path.Combine(carpeta, "Ayuda.html")))
     End Sub
 End Class
