@@ -1,4 +1,0 @@
-Partial Public Class Form1
-    Inherits Form
-
-End Class
