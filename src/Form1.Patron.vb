@@ -14,28 +14,22 @@ Partial Public Class Form1
         Dim patg(n - 1) As Integer
         Dim patb(n - 1) As Integer
         Dim paten(n - 1) As String
-        Dim integer3101(446) As Integer
-        Dim integer3102(446) As Integer
-        Dim integer3103(446) As Integer
         Dim i As Integer
         Dim ix As Integer
 
 
         Dim tempbmp As Bitmap
         Dim patronbmp As Bitmap
-        Dim argb141(201000) As Integer
-        Dim ima(PictureBox3.Image.Width * PictureBox3.Image.Height - 1) As Object
+        Dim ima() As Object
         tempbmp = New Bitmap(PictureBox3.Image)
         patronbmp = New Bitmap(PictureBox3.Image)
-        Dim indexi() As Integer
+        Dim distancias(446) As Integer
         ListBox2.Items.Clear()
         PictureBox2.Enabled = True
         Me.Cursor = Cursors.WaitCursor
         'partimos del patron un burdo que contiene todos los hilos
-        ima = Linq.Enumerable.ToArray(Of Object)(Linq.Enumerable.Distinct(Of Object)(Linq.Enumerable.Select(Of Object, Object)(Linq.Enumerable.Cast(Of Object)(imageninicial), Function(cn5)
-                                                                                                                                        Return cn5
-                                                                                                                                    End Function)))
-        Dim numcolores As Integer = Linq.Enumerable.Count(Of Object)(ima)
+        ima = imageninicial.Cast(Of Object).Distinct.ToArray
+        Dim numcolores As Integer = ima.Count
         ' When every distinct colour fits, the colours are copied unchanged. Slots beyond
         ' numcolores stay all zero and still take part in the nearest-colour search.
         If n >= numcolores Then
@@ -57,11 +51,7 @@ Partial Public Class Form1
             Dim imar() As Object
             ' Sorting is by alpha, highest first, so fully transparent colours sort to the end.
             ' OrderByDescending is stable, so equal alphas keep their Distinct order.
-            imar = Linq.Enumerable.ToArray(Of Object)(Linq.Enumerable.OrderByDescending(Of Object, Short)(Linq.Enumerable.Select(Of Object, Object)(ima, Function(cn5)
-                                                                                                                                                                    Return cn5
-                                                                                                                                                                End Function), Function(cn6)
-                                                                                                                                                                                   Return cn6.a
-                                                                                                                                                               End Function))
+            imar = ima.OrderByDescending(Function(c) c.a).ToArray
             pat(0) = imar(0).a
             patr(0) = imar(0).r
             patg(0) = imar(0).g
@@ -100,9 +90,7 @@ Partial Public Class Form1
         End If
         Barra.Minimum = 0
         Barra.Value = 0
-        indexi = Linq.Enumerable.ToArray(Of Integer)(Linq.Enumerable.Select(Of Integer, Integer)(integer3103, Function(cn10)
-                                                                                                         Return Integer.MaxValue
-                                                                                                     End Function))
+        distancias = (From d In distancias Select Integer.MaxValue).ToArray
         Barra.Value = 0
         Barra.Maximum = tempbmp.Width - 1
         Label1.Text = "Dibujando imagen del patrón..."
@@ -117,12 +105,12 @@ Partial Public Class Form1
                     ' The distance is the sum of absolute ARGB differences. Example: pixel
                     ' (255,200,100,50) against palette (255,190,110,50) gives 0 + 10 + 10 + 0 =
                     ' 20.
-                    indexi(ix) = Math.Abs(imageninicial(ppi, ppj).A - pat(ix)) + Math.Abs(imageninicial(ppi, ppj).R - patr(ix)) + Math.Abs(imageninicial(ppi, ppj).G - patg(ix)) + _
+                    distancias(ix) = Math.Abs(imageninicial(ppi, ppj).A - pat(ix)) + Math.Abs(imageninicial(ppi, ppj).R - patr(ix)) + Math.Abs(imageninicial(ppi, ppj).G - patg(ix)) + _
                     Math.Abs(imageninicial(ppi, ppj).B - patb(ix))
                 Next
                 ' IndexOf returns the first position holding the minimum, so a tie goes to the
                 ' lower palette slot.
-                ix = Array.IndexOf(Of Integer)(Linq.Enumerable.ToArray(Of Integer)(indexi), Linq.Enumerable.Min(indexi))
+                ix = Array.IndexOf(distancias, distancias.Min)
                 imagenpatron(ppi, ppj) = Color.FromArgb(pat(ix), patr(ix), patg(ix), patb(ix))
                 patronbmp.SetPixel(ppi, ppj, imagenpatron(ppi, ppj))
             Next
@@ -143,9 +131,7 @@ Partial Public Class Form1
             listahilos.Items.Add(dmcn(i))
             listahilos.Items(i).ImageIndex = i + 1
         Next
-        ima = Linq.Enumerable.ToArray(Of Object)(Linq.Enumerable.Distinct(Of Object)(Linq.Enumerable.Select(Of Object, Object)(Linq.Enumerable.Cast(Of Object)(imageninicial), Function(cn9)
-                                                                                                                                        Return cn9
-                                                                                                                                    End Function)))
+        ima = imageninicial.Cast(Of Object).Distinct.ToArray
         For i = 0 To listahilos.Items.Count - 1
             ' IndexOf on an Object array compares with Equals, so a boxed Color matches by value.
             If Array.IndexOf(ima, dmc(i)) < 0 Then
@@ -157,9 +143,7 @@ Partial Public Class Form1
             listahilos.Items(Array.IndexOf(dmc, ListBox2.Items(i))).Checked = True
         Next
         Dim iml() As Object
-        iml = Linq.Enumerable.ToArray(Of Object)(Linq.Enumerable.Distinct(Of Object)(Linq.Enumerable.Select(Of Object, Object)(Linq.Enumerable.Cast(Of Object)(imagenpatron), Function(cn11)
-                                                                                                                                       Return cn11
-                                                                                                                                   End Function)))
+        iml = imagenpatron.Cast(Of Object).Distinct.ToArray
         ' All checks are cleared first, so afterwards only threads actually used in imagenpatron
         ' are checked.
         For ixi As Integer = 0 To 446
@@ -256,11 +240,7 @@ Partial Public Class Form1
         Dim numsimbolo As Integer
         ' A colour's position among the opaque colours picks its symbol. ImageList1 needs two
         ' images per colour: even for light cells, odd for dark ones.
-        b = Linq.Enumerable.ToArray(Of Object)(Linq.Enumerable.Distinct(Of Object)(Linq.Enumerable.Where(Of Object)(Linq.Enumerable.Select(Of Object, Object)(Linq.Enumerable.Cast(Of Object)(imagenpatron), Function(cnb1)
-                                                                                                                                       Return cnb1
-                                                                                                                                   End Function), Function(cnb2)
-                                                                                                                                                      Return cnb2.a <> 0
-                                                                                                                                                  End Function)))
+        b = imagenpatron.Cast(Of Object).Where(Function(c) c.a <> 0).Distinct.ToArray
         Label1.Text = "Dibujando hojas del patrón..."
         StatusStrip1.Refresh()
         ' tracv counts down from -1, so the vertical offset (0 - tracv - 1) * numcolumnas is 0 on
