@@ -198,12 +198,12 @@ Partial Public Class Form1
         Else
             facti = 0.5
         End If
-        Dim numcolumnas As Integer
         Dim numfilas As Integer
+        Dim numcolumnas As Integer
         ' Example: facti 0.6 gives Int(55 / 0.6) = 91 rows down and Int(37 / 0.6) = 61 cells
         ' across per sheet.
-        numcolumnas = Int(55 / facti)
-        numfilas = Int(37 / facti)
+        numfilas = Int(55 / facti)
+        numcolumnas = Int(37 / facti)
         Dim numfy As Integer
         Dim numchx As Integer
         Dim alturafoto As Integer
@@ -212,29 +212,29 @@ Partial Public Class Form1
         anchurafoto = PictureBox4.Image.Width
         ' The sheet counts are ceilings. Example: a height of 120 with 55 rows per sheet needs 3
         ' sheets down.
-        If alturafoto Mod numcolumnas = 0 Then
-            numfy = CInt(alturafoto / numcolumnas)
+        If alturafoto Mod numfilas = 0 Then
+            numfy = CInt(alturafoto / numfilas)
         Else
-            numfy = Int(alturafoto / numcolumnas) + 1
+            numfy = Int(alturafoto / numfilas) + 1
         End If
-        If anchurafoto Mod numfilas = 0 Then
-            numchx = CInt(anchurafoto / numfilas)
+        If anchurafoto Mod numcolumnas = 0 Then
+            numchx = CInt(anchurafoto / numcolumnas)
         Else
-            numchx = Int(anchurafoto / numfilas) + 1
+            numchx = Int(anchurafoto / numcolumnas) + 1
         End If
         Dim mxi1 As Integer
         Dim mxi2 As Integer
         ' These are the last cell indexes on the first sheet, clipped to the image when it is
         ' smaller than one sheet.
-        If anchurafoto < numfilas Then
+        If anchurafoto < numcolumnas Then
             mxi1 = anchurafoto - 1
         Else
-            mxi1 = numfilas - 1
+            mxi1 = numcolumnas - 1
         End If
-        If alturafoto < numcolumnas Then
+        If alturafoto < numfilas Then
             mxi2 = alturafoto - 1
         Else
-            mxi2 = numcolumnas - 1
+            mxi2 = numfilas - 1
         End If
         Dim b() As Object
         Dim numsimbolo As Integer
@@ -243,7 +243,7 @@ Partial Public Class Form1
         b = imagenpatron.Cast(Of Object).Where(Function(c) c.a <> 0).Distinct.ToArray
         Label1.Text = "Dibujando hojas del patrón..."
         StatusStrip1.Refresh()
-        ' tracv counts down from -1, so the vertical offset (0 - tracv - 1) * numcolumnas is 0 on
+        ' tracv counts down from -1, so the vertical offset (0 - tracv - 1) * numfilas is 0 on
         ' the first sheet.
         trac.Value = 1
         tracv.Value = -1
@@ -258,12 +258,12 @@ Partial Public Class Form1
                     If pi Mod 10 = 0 Then
                         ' A label every 10 cells is moved 5 px left per digit so it sits roughly
                         ' over its column.
-                        cargraf.DrawString(pi + (trac.Value - 1) * numfilas, Label8.Font, Brushes.Black, CInt(pi * 25 * facti - 5 * Len(CStr(pi + (trac.Value - 1) * 37))), -15)
+                        cargraf.DrawString(pi + (trac.Value - 1) * numcolumnas, Label8.Font, Brushes.Black, CInt(pi * 25 * facti - 5 * Len(CStr(pi + (trac.Value - 1) * numcolumnas))), -15)
                     End If
                 End If
                 If pi = 0 Then
                     If pj Mod 10 = 0 Then
-                        cargraf.DrawString(pj + (0 - tracv.Value - 1) * numcolumnas, Label8.Font, Brushes.Black, -25, CInt(pj * 25 * facti - 7))
+                        cargraf.DrawString(pj + (0 - tracv.Value - 1) * numfilas, Label8.Font, Brushes.Black, -25, CInt(pj * 25 * facti - 7))
                     End If
                 End If
                 ' The scale is applied only around the cell drawing, so cell pi lands at pi * 25 *
@@ -343,16 +343,16 @@ Partial Public Class Form1
         miniataur = Graphics.FromImage(PictureBox12.Image)
         'hacemos lo mismo que ocurra en la carta de colores
         Dim cimi2 As Integer
-        ' The thumbnail has one pixel per stitch, so lines drawn every numfilas pixels mark
-        ' sheet edges across and every numcolumnas pixels mark them down.
-        For cimi2 = 0 To PictureBox12.Image.Width - 1 Step numfilas
+        ' The thumbnail has one pixel per stitch, so lines drawn every numcolumnas pixels mark
+        ' sheet edges across and every numfilas pixels mark them down.
+        For cimi2 = 0 To PictureBox12.Image.Width - 1 Step numcolumnas
             miniataur.DrawLine(Pens.White, cimi2, 0, cimi2, PictureBox12.Image.Height - 1)
             miniataur.DrawLine(Pens.Black, cimi2 + 1, 0, cimi2 + 1, PictureBox12.Image.Height - 1)
         Next
         'para colores
         'hacemos lo mismo que ocurra en la carta de colores
         Dim cimi3 As Integer
-        For cimi3 = 0 To PictureBox12.Image.Height - 1 Step numcolumnas
+        For cimi3 = 0 To PictureBox12.Image.Height - 1 Step numfilas
             miniataur.DrawLine(Pens.White, 0, cimi3, PictureBox12.Image.Width - 1, cimi3)
             miniataur.DrawLine(Pens.Black, 0, cimi3 + 1, PictureBox12.Image.Width - 1, cimi3 + 1)
         Next
@@ -394,7 +394,7 @@ Partial Public Class Form1
         cargraf.Dispose()
         ' The current sheet's origin in cells is scaled by the displayed-to-real thumbnail size to
         ' place the Label7 marker.
-        Label7.Location = New Point((trac.Value - 1) * numfilas * (PictureBox12.Width) / PictureBox12.Image.Width + PictureBox12.Location.X, (0 - tracv.Value - 1) * numcolumnas * (PictureBox12.Height) / PictureBox12.Image.Height + PictureBox12.Location.Y)
+        Label7.Location = New Point((trac.Value - 1) * numcolumnas * (PictureBox12.Width) / PictureBox12.Image.Width + PictureBox12.Location.X, (0 - tracv.Value - 1) * numfilas * (PictureBox12.Height) / PictureBox12.Image.Height + PictureBox12.Location.Y)
         Label6.Text = "Hoja 1.1"
         vs1.Enabled = True
         hs1.Enabled = True
