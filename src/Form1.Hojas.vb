@@ -29,56 +29,39 @@ Partial Public Class Form1
         End If
         ' Cells per page at each scale. escala 1 gives 55 rows by 37 columns, 0.8 gives 68 by 46,
         ' 0.6 gives 91 by 61, and 0.5 gives 110 by 74.
-        Dim nx As Integer = Int(55 / escala)
-        Dim ny As Integer = Int(37 / escala)
-        Dim nx2 As Integer
-        Dim ny2 As Integer
+        Dim ny As Integer = Int(55 / escala)
+        Dim nx As Integer = Int(37 / escala)
 
-        ' The names are crossed: anchoreal is the image height and is paged by nx rows, and
-        ' altoreal is the width and is paged by ny columns. Keep this pairing in the rx/ry and x/y
-        ' formulas below.
-        Dim anchoreal As Integer = PictureBox4.Image.Height
-        Dim altoreal As Integer = PictureBox4.Image.Width
-
-        ' Rounds up to the number of page rows. For example, a height of 120 with nx 55 gives 3.
-        If anchoreal Mod nx = 0 Then
-            nx2 = anchoreal / nx
-        Else
-            nx2 = Int(anchoreal / nx) + 1
-        End If
-        If altoreal Mod ny = 0 Then
-            ny2 = altoreal / ny
-        Else
-            ny2 = Int(altoreal / ny) + 1
-        End If
+        Dim altoreal As Integer = PictureBox4.Image.Height
+        Dim anchoreal As Integer = PictureBox4.Image.Width
 
         Dim i As Integer
         Dim j As Integer
         Dim x As Integer, y As Integer
 
         Dim rx As Integer
-        ' Only the last grid page across (trac.Maximum - 1) can be partial. A width of 100 with ny
+        ' Only the last grid page across (trac.Maximum - 1) can be partial. A width of 100 with nx
         ' 37 leaves 26 columns, so rx is 25. A width that divides exactly keeps a full page.
         If trac.Value = trac.Maximum - 1 Then
-            If altoreal Mod ny = 0 Then
-                rx = ny - 1
+            If anchoreal Mod nx = 0 Then
+                rx = nx - 1
             Else
-                rx = (altoreal Mod ny) - 1
+                rx = (anchoreal Mod nx) - 1
             End If
         Else
-            rx = ny - 1
+            rx = nx - 1
         End If
         Dim ry As Integer
         ' tracv runs on negative values, so -tracv.Value is the 1-based page row and tracv.Minimum
         ' is the bottom page, which takes the leftover rows.
         If tracv.Value = tracv.Minimum Then
-            If anchoreal Mod nx = 0 Then
-                ry = nx - 1
+            If altoreal Mod ny = 0 Then
+                ry = ny - 1
             Else
-                ry = (anchoreal Mod nx) - 1
+                ry = (altoreal Mod ny) - 1
             End If
         Else
-            ry = nx - 1
+            ry = ny - 1
         End If
 
         Dim grp As Pen
@@ -97,13 +80,13 @@ Partial Public Class Form1
             Label7.Visible = False
             ' Moves the page marker over the thumbnail by scaling the page's first cell from
             ' pattern pixels to PictureBox12 pixels.
-            Label7.Location = New Point((trac.Value - 1) * ny * PictureBox12.Width / PictureBox12.Image.Width + PictureBox12.Location.X, (-tracv.Value - 1) * nx * PictureBox12.Height / PictureBox12.Image.Height + PictureBox12.Location.Y)
+            Label7.Location = New Point((trac.Value - 1) * nx * PictureBox12.Width / PictureBox12.Image.Width + PictureBox12.Location.X, (-tracv.Value - 1) * ny * PictureBox12.Height / PictureBox12.Image.Height + PictureBox12.Location.Y)
             For i = 0 To rx
                 For j = 0 To ry
-                    ' Absolute pattern cell. For example, page 2 across with ny 37 starts at
+                    ' Absolute pattern cell. For example, page 2 across with nx 37 starts at
                     ' column 37.
-                    x = i + (trac.Value - 1) * ny
-                    y = j + (-tracv.Value - 1) * nx
+                    x = i + (trac.Value - 1) * nx
+                    y = j + (-tracv.Value - 1) * ny
                     If j = 0 Then
                         If (x) Mod 10 = 0 Then
                             ' Rulers are drawn before the scale is applied, so positions are
@@ -341,24 +324,11 @@ Partial Public Class Form1
         Else
             escala = 0.5
         End If
-        Dim nx As Integer = Int(55 / escala)
-        Dim ny As Integer = Int(37 / escala)
+        Dim ny As Integer = Int(55 / escala)
+        Dim nx As Integer = Int(37 / escala)
 
-        Dim anchoreal As Integer = PictureBox4.Image.Height
-        Dim altoreal As Integer = PictureBox4.Image.Width
-
-        Dim nx2 As Integer
-        Dim ny2 As Integer
-        If anchoreal Mod nx = 0 Then
-            nx2 = anchoreal / nx
-        Else
-            nx2 = Int(anchoreal / nx) + 1
-        End If
-        If altoreal Mod ny = 0 Then
-            ny2 = altoreal / ny
-        Else
-            ny2 = Int(altoreal / ny) + 1
-        End If
+        Dim altoreal As Integer = PictureBox4.Image.Height
+        Dim anchoreal As Integer = PictureBox4.Image.Width
 
         Dim i As Integer
         Dim j As Integer
@@ -366,23 +336,23 @@ Partial Public Class Form1
 
         Dim rx As Integer
         If trac.Value = trac.Maximum - 1 Then
-            If altoreal Mod ny = 0 Then
-                rx = ny - 1
+            If anchoreal Mod nx = 0 Then
+                rx = nx - 1
             Else
-                rx = (altoreal Mod ny) - 1
+                rx = (anchoreal Mod nx) - 1
             End If
         Else
-            rx = ny - 1
+            rx = nx - 1
         End If
         Dim ry As Integer
         If tracv.Value = tracv.Minimum Then
-            If anchoreal Mod nx = 0 Then
-                ry = nx - 1
+            If altoreal Mod ny = 0 Then
+                ry = ny - 1
             Else
-                ry = (anchoreal Mod nx) - 1
+                ry = (altoreal Mod ny) - 1
             End If
         Else
-            ry = nx - 1
+            ry = ny - 1
         End If
 
         Dim grp As Pen
@@ -397,11 +367,11 @@ Partial Public Class Form1
 
         Label7.Visible = False
         ' Uses the same page origin as trac_Scroll so the thumbnail marker matches the drawn page.
-        Label7.Location = New Point((trac.Value - 1) * ny * PictureBox12.Width / PictureBox12.Image.Width + PictureBox12.Location.X, (-tracv.Value - 1) * nx * PictureBox12.Height / PictureBox12.Image.Height + PictureBox12.Location.Y)
+        Label7.Location = New Point((trac.Value - 1) * nx * PictureBox12.Width / PictureBox12.Image.Width + PictureBox12.Location.X, (-tracv.Value - 1) * ny * PictureBox12.Height / PictureBox12.Image.Height + PictureBox12.Location.Y)
         For i = 0 To rx
             For j = 0 To ry
-                x = i + (trac.Value - 1) * ny
-                y = j + (-tracv.Value - 1) * nx
+                x = i + (trac.Value - 1) * nx
+                y = j + (-tracv.Value - 1) * ny
                 If j = 0 Then
                     If (x) Mod 10 = 0 Then
                         g.DrawString((x).ToString, Label8.Font, Brushes.Black, CInt(i * 25 * escala - 5 * Len((x).ToString)), -15)
