@@ -268,13 +268,10 @@ Partial Public Class Form1
 
 
             Dim imagenbase As Bitmap
-            Dim imagentemporal As Bitmap
 
             ' The base image starts as a copy of the displayed bitmap, so its pixels are then
             ' overwritten with thread shades.
             imagenbase = New Bitmap(PictureBox3.Image)
-
-            imagentemporal = New Bitmap(PictureBox3.Image)
 
             Me.Cursor = Cursors.WaitCursor
             Dim numero6 As Integer

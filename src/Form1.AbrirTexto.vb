@@ -202,13 +202,11 @@ Partial Public Class Form1
 
         'imagen base
         Dim mapa As New Bitmap(PictureBox3.Image)
-        Dim mapa1 As New Bitmap(PictureBox3.Image)
         Dim z As New Color
         Dim numcolores As Integer
         Dim i1 As Integer
         Cursor = Cursors.WaitCursor
         numcolores = 447
-        x = 447
         colores = 0
         '---Conversión de colores a DMC----
         Label1.Text = "Convirtiendo colores a DMC..."

@@ -13,7 +13,6 @@ Partial Public Class Form1
             ZoomX4ToolStripMenuItem.Checked = False
             ZoomX5ToolStripMenuItem.Checked = False
             ToolStripMenuItem20.Checked = False
-            ToolStripMenuItem20.Checked = False
             zbordado(1)
         End If
     End Sub
@@ -25,7 +24,6 @@ Partial Public Class Form1
             ZoomX3ToolStripMenuItem.Checked = False
             ZoomX4ToolStripMenuItem.Checked = False
             ZoomX5ToolStripMenuItem.Checked = False
-            ToolStripMenuItem20.Checked = False
             ToolStripMenuItem20.Checked = False
             zbordado(2)
         End If
@@ -228,7 +226,6 @@ Partial Public Class Form1
             ToolStripMenuItem23.Checked = True
             Exit Sub
         End If
-        Dim dibu As Bitmap
         Dim dibu2 As Bitmap
         Dim nh, mh As Integer
         Dim por As Single
@@ -242,7 +239,6 @@ Partial Public Class Form1
         Dim numcolor As Integer
         Dim numdmc As String
         Dim numdmc2 As Single
-        dibu = New Bitmap(PictureBox4.Image)
         dibu2 = New Bitmap(1043, 1475)
         Dim anterior As Image = PictureBox11.Image
         PictureBox11.Image = dibu2
@@ -274,17 +270,6 @@ Partial Public Class Form1
         ' x holds the pattern height (rows) and y the width (columns).
         x = PictureBox4.Image.Height
         y = PictureBox4.Image.Width
-        Dim totalx, totaly As Integer
-        If x Mod mh = 0 Then
-            totalx = x / mh
-        Else
-            totalx = Int(x / mh) + 1
-        End If
-        If y Mod nh = 0 Then
-            totaly = y / nh
-        Else
-            totaly = Int(y / nh) + 1
-        End If
         Dim lx, ly As Integer
         ' The last column sheet shows only the remainder. Example: width 100 with nh 37 leaves 26
         ' columns, so ly = 25.
@@ -458,7 +443,6 @@ Partial Public Class Form1
             graf.DrawString(DateTimePicker1.Text, DateTimePicker1.Font, Brushes.Black, 750, dibu2.Height - 90)
         End If
         graf.Dispose()
-        dibu.Dispose()
         PictureBox11.Refresh()
     End Sub
 

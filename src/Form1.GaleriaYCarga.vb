@@ -126,8 +126,6 @@ Partial Public Class Form1
         KeyPreview = True
         nci.Text = Str(0)
         ReDim imageninicial(b1.Width - 1, b1.Height - 1)
-        Dim flag As Integer = 0
-        Dim flag2 As Integer = 0
         For i = 0 To b1.Width - 1
             For j = 0 To b1.Height - 1
                 Dim c As Color = b1.GetPixel(i, j)
@@ -182,14 +180,11 @@ Partial Public Class Form1
         Dim pepe(lista.Count - 1) As Color
         Dim refe As Bitmap
         refe = New Bitmap(PictureBox3.Image)
-        Dim cbz As Bitmap
-        cbz = New Bitmap(PictureBox3.Image)
 
         Me.Cursor = Cursors.WaitCursor
 
-        Dim nn1, nn2, nn As Integer
+        Dim nn1, nn As Integer
         nn1 = 447
-        nn2 = 447
         nn = 0
         Label1.Text = "Convirtiendo colores a DMC..."
         StatusStrip1.Refresh()

@@ -6,15 +6,11 @@ Partial Public Class Form1
         Dim h As Integer
         Dim n As Integer
         Dim lo As Integer
-        Dim hor As Integer
-        Dim ver As Integer
         Dim alub As Integer
         Dim altb As Integer
-        Dim z, y, s, t, hh, ii As Integer
+        Dim z, s, t, hh, ii As Integer
         Dim p As Pen
         Dim re As Single
-        Dim impox As Point
-        Dim impoy As Point
 
         Dim g As Graphics = Graphics.FromImage(PictureBox11.Image)
         ' Leaves a 59 × 50 margin for the grid numbers; the fill below starts at the image origin.
@@ -48,18 +44,6 @@ Partial Public Class Form1
 
         altb = PictureBox4.Image.Height
         alub = PictureBox4.Image.Width
-
-        If altb Mod n = 0 Then
-            ver = altb / n
-        Else
-            ver = Int(altb / n) + 1
-        End If
-
-        If alub Mod h = 0 Then
-            hor = alub / h
-        Else
-            hor = Int(alub / h) + 1
-        End If
 
 
         ' trac.Maximum is the legend sheet, so Maximum - 1 is the last pattern column and gets the

@@ -47,7 +47,6 @@ Partial Public Class Form1
             ZoomX4ToolStripMenuItem.Checked = False
             ZoomX5ToolStripMenuItem.Checked = False
             ToolStripMenuItem20.Checked = False
-            ToolStripMenuItem20.Checked = False
             ' At 2.7 zbordado scales the preview about 1:1 (see the size calculation there).
             zbordado(2.7)
         End If
@@ -130,7 +129,6 @@ Partial Public Class Form1
         'Al Marcar un hilo generar la lista de hilos utilizados y que se necesitan
         If chie = False Then Exit Sub
         Dim x As Integer
-        Dim wi As Bitmap = New Bitmap(PictureBox1.Image)
         ListBox2.Items.Clear()
         For x = 0 To listahilos.Items.Count - 1
             If listahilos.Items(x).Checked = True Then
@@ -140,7 +138,6 @@ Partial Public Class Form1
             End If
         Next
 
-        wi.Dispose()
         ' 3150 / 7 = 450 rows of 7 px, room for every one of the 447 chart colours.
         Dim anterior As Image = carta2.Image
         carta2.Image = New Bitmap(34, 3150)

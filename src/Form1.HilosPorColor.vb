@@ -22,7 +22,7 @@ Partial Public Class Form1
 
         ' Groups the thread colours into families by channel order, then rebuilds the list in that
         ' order. Each item keeps its icon and check mark.
-        Dim hila3(), hila5(), hila9(), hila11(), hila13(), hila15(), hila19(), hila1(), hila7(), hila17(), _
+        Dim hila3(), hila5(), hila9(), hila11(), hila13(), hila15(), hila1(), hila7(), hila17(), _
         hilaaux(), ordenaslista() As Drawing.Color
         Dim nombresaux() As String
         ' With an empty list these arrays have length zero and every loop below is skipped.

@@ -4,7 +4,6 @@ Partial Public Class Form1
     Private Sub trac_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles trac.Scroll
         Me.Cursor = Cursors.WaitCursor
 
-        Dim bmp As New Bitmap(PictureBox4.Image)
         Dim bit As New Bitmap(1043, 1475)
         Dim anterior As Image = PictureBox11.Image
         PictureBox11.Image = bit
@@ -232,7 +231,6 @@ Partial Public Class Form1
             g.DrawString(DateTimePicker1.Text, DateTimePicker1.Font, Brushes.Black, 750, bit.Height - 90)
         End If
         g.Dispose()
-        bmp.Dispose()
         PictureBox11.Refresh()
 
         ' The label is set after drawing, and the legend page gets its own title.
@@ -302,7 +300,6 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub tracv_Scroll1(ByVal sender As Object, ByVal e As System.EventArgs) Handles tracv.Scroll
         Me.Cursor = Cursors.WaitCursor
-        Dim bmp As New Bitmap(PictureBox4.Image)
         Dim bit As New Bitmap(1043, 1475)
         Dim anterior As Image = PictureBox11.Image
         PictureBox11.Image = bit
@@ -430,7 +427,6 @@ Partial Public Class Form1
             g.DrawString(DateTimePicker1.Text, DateTimePicker1.Font, Brushes.Black, 750, bit.Height - 90)
         End If
         g.Dispose()
-        bmp.Dispose()
         PictureBox11.Refresh()
         Label6.Text = "Hoja " + trac.Value.ToString + "." + (-tracv.Value).ToString
         Me.Cursor = Cursors.Arrow

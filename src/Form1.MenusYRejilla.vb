@@ -346,7 +346,6 @@ eee:
         ZoomX4ToolStripMenuItem.Checked = True
         ZoomX5ToolStripMenuItem.Checked = False
         ToolStripMenuItem20.Checked = False
-        ToolStripMenuItem20.Checked = False
         zbordado(4)
     End Sub
 
@@ -357,7 +356,6 @@ eee:
         ZoomX3ToolStripMenuItem.Checked = False
         ZoomX4ToolStripMenuItem.Checked = False
         ZoomX5ToolStripMenuItem.Checked = True
-        ToolStripMenuItem20.Checked = False
         ToolStripMenuItem20.Checked = False
         zbordado(5)
     End Sub

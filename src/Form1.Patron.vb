@@ -180,8 +180,6 @@ Partial Public Class Form1
         End If
         'carta de colores -dibujagrafica
         Barra.Value = 0
-        Dim pintaura As Bitmap
-        pintaura = New Bitmap(PictureBox4.Image)
         Dim carbmp As Bitmap
         carbmp = New Bitmap(1042, 1474)
         PictureBox11.Image = carbmp
@@ -332,7 +330,6 @@ Partial Public Class Form1
         ' stretched to fit.
         If PictureBox12.Image.Width < 218 And PictureBox12.Image.Height < 218 Then
             PictureBox12.SizeMode = PictureBoxSizeMode.AutoSize
-            PictureBox12.SizeMode = PictureBoxSizeMode.Normal
             PictureBox12.SizeMode = PictureBoxSizeMode.Normal
         Else
             PictureBox12.SizeMode = PictureBoxSizeMode.StretchImage

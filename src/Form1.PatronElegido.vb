@@ -15,21 +15,14 @@ Partial Public Class Form1
         Dim r, b1, b2, p12, p13 As Integer
         Dim li As Integer = ListBox2.Items.Count
         Me.Refresh()
-        Dim rm(446), gm(446), bm(446) As Integer
         Dim hilopatron(446) As String
         Dim rp(446), gp(446), bp(446) As Integer
         Dim hilopatroncomple(446) As String
-        Dim muestras As Integer
         Dim indices(446) As Integer
         Dim rango(201000) As Integer
-        Dim imagenpatron1(PictureBox3.Image.Width * PictureBox3.Image.Height - 1) As Object
         Dim m As New Bitmap(PictureBox3.Image)
         Dim n As New Bitmap(PictureBox3.Image)
-        Dim cartonf As Bitmap
-        Dim indices1() As Integer = (From k In indices Let z = k Select z).ToArray
-        Dim rango2() As Integer = (From k In rango Let z = k Select z).ToArray
         Cursor = Cursors.WaitCursor
-        muestras = 447
         imagenpatron = New Color(m.Width - 1, m.Height - 1) {}
         PictureBox2.Enabled = True
         PictureBox2.Visible = True
@@ -112,7 +105,6 @@ Partial Public Class Form1
         PictureBox11.Enabled = True
         PictureBox11.Visible = True
 
-        cartonf = New Bitmap(PictureBox4.Image)
         Dim carton2 As New Bitmap(1043, 1475)
         PictureBox11.Image = carton2
         Dim g As Graphics = Graphics.FromImage(PictureBox11.Image)
@@ -136,13 +128,9 @@ Partial Public Class Form1
         Dim espaciadoh As Integer = Int(55 / zoom)
         Dim espaciadoa As Integer = Int(37 / zoom)
 
-        Dim altocartonb, anchocartonb, niva, nica As Integer
+        Dim altocartonb, anchocartonb As Integer
 
         altocartonb = PictureBox4.Image.Height : anchocartonb = PictureBox4.Image.Width
-        ' This is a ceiling division. A 100 px wide image splits as 37 + 37 + 26, so nica is 3
-        ' sheets across.
-        If altocartonb Mod espaciadoh = 0 Then niva = altocartonb / espaciadoh Else niva = Int(altocartonb / espaciadoh) + 1
-        If anchocartonb Mod espaciadoa = 0 Then nica = anchocartonb / espaciadoa Else nica = Int(anchocartonb / espaciadoa) + 1
 
         If anchocartonb < espaciadoa Then
             ' b1 and b2 are the last column and row drawn on this sheet. They are shortened when
@@ -231,7 +219,6 @@ Partial Public Class Form1
         ' are stretched to the box.
         If PictureBox12.Image.Width < 218 And PictureBox12.Image.Height < 218 Then
             PictureBox12.SizeMode = PictureBoxSizeMode.AutoSize
-            PictureBox12.SizeMode = PictureBoxSizeMode.Normal
             PictureBox12.SizeMode = PictureBoxSizeMode.Normal
         Else
             PictureBox12.SizeMode = PictureBoxSizeMode.StretchImage

@@ -11,7 +11,6 @@ Partial Public Class Form1
             ToolStripMenuItem24.Checked = True
             Exit Sub
         End If
-        Dim imagenpart As New Bitmap(PictureBox4.Image)
         Dim bmp As New Bitmap(1043, 1475)
         Dim anterior As Image = PictureBox11.Image
         PictureBox11.Image = bmp
@@ -42,17 +41,6 @@ Partial Public Class Form1
         Dim largo As Integer
         largo = PictureBox4.Image.Height
         tam = PictureBox4.Image.Width
-        Dim anchot, largot As Integer
-        If largo Mod xs = 0 Then
-            largot = largo / xs
-        Else
-            largot = Int(largo / xs) + 1
-        End If
-        If tam Mod ys = 0 Then
-            anchot = tam / ys
-        Else
-            anchot = Int(tam / ys) + 1
-        End If
 
         Dim fm As Integer
 
@@ -255,7 +243,6 @@ Partial Public Class Form1
             g.DrawString(Me.DateTimePicker1.Text, Me.DateTimePicker1.Font, Brushes.Black, 750, bmp.Height - 90)
         End If
         g.Dispose()
-        imagenpart.Dispose()
         PictureBox11.Refresh()
     End Sub
 
