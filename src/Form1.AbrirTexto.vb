@@ -306,7 +306,7 @@ Partial Public Class Form1
         Next
         ' Descending order puts the transparent marker first if present, then white, with black
         ' last among the greys.
-        Dim orden() As Integer = coloresi.Select(Function(x1) x1).OrderByDescending(Function(x2) x2).ToArray()
+        Dim orden() As Integer = coloresi.OrderByDescending(Function(c) c).ToArray()
         For i = 0 To orden.Count - 1
             ListBox1.Items.Add(Color.FromArgb(orden(i)))
         Next

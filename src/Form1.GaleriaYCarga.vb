@@ -520,10 +520,10 @@ parar:
                 If PictureBox3.Image.Width * PictureBox3.Image.Height * (intrate * x) ^ 2 > 18000000 Then
                     intrate = Math.Sqrt(18000000 / PictureBox3.Image.Width / PictureBox3.Image.Height) / x
                 End If
-                zoom3("Ampliando la imagen base...", PictureBox3, PictureBox1, intrate, Panel1, hs, vs, 0 - 1, 0 - 1)
+                zoom3("Ampliando la imagen base...", PictureBox3, PictureBox1, intrate, Panel1, hs, vs, -1, -1)
 
                 If PictureBox2.Enabled Then
-                    zoom3("Ampliando la imagen del patrón...", PictureBox4, PictureBox2, 1, Panel2, hs1, vs1, 0 - 1, 0 - 1)
+                    zoom3("Ampliando la imagen del patrón...", PictureBox4, PictureBox2, 1, Panel2, hs1, vs1, -1, -1)
                 End If
 
             End If

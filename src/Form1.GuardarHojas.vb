@@ -80,7 +80,7 @@ Partial Public Class Form1
         ' Distinct keeps the order in which colours are first seen, so a colour's index, and with
         ' it its symbol, is the same on every sheet and on the legend. The image list needs two
         ' images per colour.
-        Dim existentes() As Object = imagenpatron.Cast(Of Object).Select(Function(color) color).Where(Function(color) color.A <> 0).Distinct.ToArray
+        Dim existentes() As Object = imagenpatron.Cast(Of Object).Where(Function(color) color.A <> 0).Distinct.ToArray
         Dim indic As Integer
 
         If trac.Value < trac.Maximum Then

@@ -42,7 +42,7 @@ Partial Public Class Form1
         Next
 
         ' Copies every name in list order.
-        nombresaux = (From Str As String In nombres Select Str Where Str = Str).ToArray
+        nombresaux = nombres.ToArray
         ordenaslista = (From valor1 As String In nombresaux Select dmc(Array.IndexOf(dmcn, valor1))).ToArray
 
         ' Skips black (R+G+B = 0) and keeps colours with R >= G >= B, darkest first. For example
@@ -89,45 +89,45 @@ Partial Public Class Form1
         ordenaslista = ordenaslista.Except(hila3).Except(hila5).Except(hila9).Except(hila11) _
             .Except(hila13).Except(hila15).Except(colas).ToArray
         ' This second pass sorts whatever the first pass left, with no filter.
-        hila3 = (From Str As Color In ordenaslista Select Str Where Str = Str Order By _
+        hila3 = (From Str As Color In ordenaslista Order By _
             (CInt(Str.G) + Str.B + ((255 - Str.R) * 2))).ToArray
 
-        hila5 = (From Str As Color In ordenaslista Select Str Where Str = Str Order By _
+        hila5 = (From Str As Color In ordenaslista Order By _
             (CInt(Str.B) + Str.R + ((255 - Str.G) * 2))).ToArray
 
-        hila9 = (From Str As Color In ordenaslista Select Str Where Str = Str Order By _
+        hila9 = (From Str As Color In ordenaslista Order By _
             (CInt(Str.G) + Str.R + ((255 - Str.B) * 2))).ToArray
 
-        hila11 = (From Str As Color In ordenaslista Select Str Where Str = Str Order By _
+        hila11 = (From Str As Color In ordenaslista Order By _
             (CInt(Str.B) + Str.G + ((255 - Str.R) * 2))).ToArray
 
-        hila13 = (From Str As Color In ordenaslista Select Str Where Str = Str Order By _
+        hila13 = (From Str As Color In ordenaslista Order By _
             (CInt(Str.R) + Str.G + ((255 - Str.B) * 2))).ToArray
 
-        hila15 = (From Str As Color In ordenaslista Select Str Where Str = Str Order By _
+        hila15 = (From Str As Color In ordenaslista Order By _
             (CInt(Str.R) + Str.B + ((255 - Str.G) * 2))).ToArray
 
         hilaaux = ordenaslista.Except(hila3).Except(hila5).Except(hila9).Except(hila11) _
             .Except(hila13).Except(hila15).Except(colas).ToArray
 
-        hila1 = (From Str As Color In hilaaux Select Str Where Str = Str Order By _
+        hila1 = (From Str As Color In hilaaux Order By _
             (Str.G)).ToArray
 
-        hila7 = (From Str As Color In hilaaux Select Str Where Str = Str Order By _
+        hila7 = (From Str As Color In hilaaux Order By _
             (Str.R)).ToArray
 
-        hila17 = (From Str As Color In hilaaux Select Str Where Str = Str Order By _
+        hila17 = (From Str As Color In hilaaux Order By _
             (Str.B)).ToArray
 
         hilaaux = hilaaux.Except(hila1).Except(hila7).Except(hila17).ToArray
 
-        hila1 = (From Str As Color In hilaaux Select Str Where Str = Str Order By _
+        hila1 = (From Str As Color In hilaaux Order By _
         (Str.B)).ToArray
 
-        hila7 = (From Str As Color In hilaaux Select Str Where Str = Str Order By _
+        hila7 = (From Str As Color In hilaaux Order By _
         (Str.G)).ToArray
 
-        hila17 = (From Str As Color In hilaaux Select Str Where Str = Str Order By _
+        hila17 = (From Str As Color In hilaaux Order By _
         (Str.R)).ToArray
 
 
@@ -136,7 +136,7 @@ Partial Public Class Form1
 
         ' Union keeps the first occurrence and drops repeats, so each colour stays where it first
         ' appears. The later Union chains only append colours not already placed.
-        hilas = (From valor1 As Color In hila3 Select valor1 Where valor1 = valor1).ToArray _
+        hilas = hila3 _
             .Union(hila13).ToArray.Union(hila15).ToArray.Union(hila5).ToArray.Union(hila7).ToArray.Union(hila17).ToArray _
             .Union(hila9).ToArray.Union(hila11).ToArray.Union(hila1).ToArray.Union(colas).ToArray
         hilas = hilas.Union(hila9).ToArray.Union(hila1).ToArray.Union(hila7).ToArray.Union(hila13).ToArray.Union(hila15).ToArray.Union(hila17).ToArray _

@@ -71,7 +71,7 @@ Partial Public Class Form1
         End If
 
         'creao tabla de colores
-        Dim tabla = imagenpatron.Cast(Of Object).Select(Function(ii) ii).Where(Function(jj) jj.A <> 0).Distinct().ToArray
+        Dim tabla = imagenpatron.Cast(Of Object).Where(Function(c) c.A <> 0).Distinct().ToArray
         Dim indice As Integer
         ' trac.Maximum is reserved for the legend page. Every lower value is a column of grid
         ' pages.
@@ -360,7 +360,7 @@ Partial Public Class Form1
         End If
         'creao tabla de colores
 
-        Dim tabla = imagenpatron.Cast(Of Object).Select(Function(ii) ii).Where(Function(jj) jj.A <> 0).Distinct().ToArray
+        Dim tabla = imagenpatron.Cast(Of Object).Where(Function(c) c.A <> 0).Distinct().ToArray
 
         Label7.Visible = False
         ' Uses the same page origin as trac_Scroll so the thumbnail marker matches the drawn page.

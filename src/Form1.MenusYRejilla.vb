@@ -263,17 +263,17 @@ Partial Public Class Form1
                     ' at half of it to match the centred location.
                     HScrollBar1.Minimum = (Panel6.Width - 2 - PictureBox9.Width)
                     HScrollBar1.Value = Int((Panel6.Width - 2 - PictureBox9.Width) / 2)
-                    HScrollBar1.Enabled = 1
+                    HScrollBar1.Enabled = True
                 Else
-                    HScrollBar1.Enabled = 0
+                    HScrollBar1.Enabled = False
                 End If
                 If PictureBox9.Height > Panel6.Height - 2 Then
                     VScrollBar1.Maximum = 0
                     VScrollBar1.Minimum = (Panel6.Height - 2 - PictureBox9.Height)
                     VScrollBar1.Value = Int((Panel6.Height - 2 - PictureBox9.Height) / 2)
-                    VScrollBar1.Enabled = 1
+                    VScrollBar1.Enabled = True
                 Else
-                    VScrollBar1.Enabled = 0
+                    VScrollBar1.Enabled = False
                 End If
             End With
         End If

@@ -370,7 +370,7 @@ Partial Public Class Form1
         If PictureBox11.Height > Panel3.Height - 2 Then
             vs2.Maximum = 0
             vs2.Minimum = Panel3.Height - 2 - PictureBox11.Height
-            vs2.Value = CInt(Int((Panel3.Height - 2 - PictureBox11.Height) / 2))
+            vs2.Value = Int((Panel3.Height - 2 - PictureBox11.Height) / 2)
             vs2.Enabled = True
         Else
             vs2.Enabled = False

@@ -67,7 +67,7 @@ Partial Public Class Form1
         Barra.Value = 0
         Dim a3() As Integer = (From k In indices Let z = Integer.MaxValue Select z).ToArray
         Barra.Value = 0
-        Barra.Maximum = CInt(m.Width - 1)
+        Barra.Maximum = m.Width - 1
         Label1.Text = "Dibujando imagen del patrón..."
         StatusStrip1.Refresh()
         ' x runs in the outer loop, so the progress bar advances once per column. Both colour
@@ -110,10 +110,10 @@ Partial Public Class Form1
         Dim g As Graphics = Graphics.FromImage(PictureBox11.Image)
         ' This moves the origin to (59, 50). Row numbers at x = -25, and column numbers and the
         ' header at negative y, then land in the page margin.
-        g.TranslateTransform(60.0F - 1.0F, 50.0F)
+        g.TranslateTransform(59, 50)
         ' The rectangle starts at (-59, -50) to cancel the translation, so the whole page is
         ' whitened.
-        g.FillRectangle(Brushes.White, -60 + 1, -50, carton2.Width + 1, carton2.Height + 1)
+        g.FillRectangle(Brushes.White, -59, -50, carton2.Width + 1, carton2.Height + 1)
         TamañoCuadrículaToolStripMenuItem.Enabled = False
 
 
@@ -147,7 +147,7 @@ Partial Public Class Form1
         End If
 
         Dim a2() As Object
-        a2 = (From y In CType(imagenpatron, IEnumerable) Select y Where y IsNot Nothing).Distinct.ToArray
+        a2 = imagenpatron.Cast(Of Object).Distinct.ToArray
         Label1.Text = "Dibujando hojas del patrón..."
         StatusStrip1.Refresh()
         ' These must be set before the loop because the axis numbers are computed from trac.Value
@@ -249,7 +249,7 @@ Partial Public Class Form1
             ' width, and they start midway. An 800 px panel with the 1043 px page gives -245 and a
             ' start of -123, because Int rounds down.
             hs2.Minimum = Panel3.Width - 2 - PictureBox11.Width
-            hs2.Value = CInt(Int((Panel3.Width - 2 - PictureBox11.Width) / 2))
+            hs2.Value = Int((Panel3.Width - 2 - PictureBox11.Width) / 2)
             hs2.Enabled = True
         Else
             hs2.Enabled = False
@@ -257,7 +257,7 @@ Partial Public Class Form1
         If PictureBox11.Height > Panel3.Height - 2 Then
             vs2.Maximum = 0
             vs2.Minimum = Panel3.Height - 2 - PictureBox11.Height
-            vs2.Value = CInt(Int((Panel3.Height - 2 - PictureBox11.Height) / 2))
+            vs2.Value = Int((Panel3.Height - 2 - PictureBox11.Height) / 2)
             vs2.Enabled = True
         Else
             vs2.Enabled = False

@@ -6,12 +6,7 @@ Partial Public Class Form1
     ''' overflows.
     ''' </summary>
     Private Shared Function SumaComponentes(ByVal colorOrigen As Color) As Short
-        Dim rojo As Short = Int(Color.FromArgb(colorOrigen.ToArgb()).R)
-        Dim colorAzul As Color
-        Dim colorVerde As Color = Color.FromArgb(colorOrigen.ToArgb())
-        Dim suma As Short = rojo + Int(colorVerde.G)
-        colorAzul = Color.FromArgb(colorOrigen.ToArgb())
-        Return suma + Int(colorAzul.B)
+        Return CShort(colorOrigen.R) + colorOrigen.G + colorOrigen.B
     End Function
 
     Private Shared Function Identidad(ByVal valor As Object) As Object
