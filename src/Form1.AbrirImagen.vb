@@ -21,12 +21,12 @@ Partial Public Class Form1
         Dim pixel As Color
         Dim imagen As Bitmap
         Dim nombreimagen As String
-        Dim chi9 As Integer
-        Dim TempObjArray() As Object
-        Dim tempcolor() As Color
-        Dim temp2(446) As Integer
-        Dim tempi As Integer
-        Dim tempmin As Integer
+        Dim falta As Integer
+        Dim distintos() As Object
+        Dim colores() As Color
+        Dim dif(446) As Integer
+        Dim numhilos As Integer
+        Dim masproximo As Integer
         Dim roja As Integer
         Dim verdee As Integer
         Dim azull As Integer
@@ -205,32 +205,32 @@ Partial Public Class Form1
             For x = 0 To imagen.Width - 1
                 For y = 0 To imagen.Height - 1
                     pixel = imagen.GetPixel(x, y)
-                    chi9 = 255 - pixel.A
+                    falta = 255 - pixel.A
 
-                    If chi9 < 0 Then chi9 = 0
+                    If falta < 0 Then falta = 0
 
 
                     ' Fairly opaque pixels are lightened toward white by the missing alpha,
-                    ' clamped at 255. For example, A=200 and R=100 give chi9=55 and R=155. The
+                    ' clamped at 255. For example, A=200 and R=100 give falta=55 and R=155. The
                     ' result is always fully opaque.
                     If pixel.A > 192 Then
 
-                        If chi9 + pixel.R > 255 Then
+                        If falta + pixel.R > 255 Then
                             roja = 255
                         Else
-                            roja = chi9 + pixel.R
+                            roja = falta + pixel.R
                         End If
 
-                        If chi9 + pixel.G > 255 Then
+                        If falta + pixel.G > 255 Then
                             verdee = 255
                         Else
-                            verdee = chi9 + pixel.G
+                            verdee = falta + pixel.G
                         End If
 
-                        If chi9 + pixel.B > 255 Then
+                        If falta + pixel.B > 255 Then
                             azull = 255
                         Else
-                            azull = chi9 + pixel.B
+                            azull = falta + pixel.B
                         End If
 
                         ' The alpha is fixed at 255, so only the transparency marker has alpha 0.
@@ -251,7 +251,7 @@ Partial Public Class Form1
 
             ' Color is a structure with value equality, so Distinct removes repeated colours even
             ' though they are boxed as Object.
-            TempObjArray = imageninicial.Cast(Of Object).Select(Function(c) c).Distinct.ToArray
+            distintos = imageninicial.Cast(Of Object).Distinct.ToArray
 
             fa.Text = 1
             Me.Text = "EvriRa Versión 3.0 Demo - " & nombreimagen
@@ -261,10 +261,10 @@ Partial Public Class Form1
             chi.Checked = True
 
 
-            Dim temp1(446) As Color
-            Dim tempn1(446) As String
+            Dim dmcf(446) As Color
+            Dim dmcnf(446) As String
 
-            ReDim tempcolor(TempObjArray.Count - 1)
+            ReDim colores(distintos.Count - 1)
 
 
             Dim imagenbase As Bitmap
@@ -274,44 +274,44 @@ Partial Public Class Form1
             imagenbase = New Bitmap(PictureBox3.Image)
 
             Me.Cursor = Cursors.WaitCursor
-            Dim numero6 As Integer
-            numero6 = 447
-            tempi = 0
+            Dim numcolores As Integer
+            numcolores = 447
+            numhilos = 0
             Label1.Text = "Convirtiendo colores a DMC..."
             StatusStrip1.Refresh()
 
-            For x = 0 To TempObjArray.Count - 1
-                tempcolor(x) = TempObjArray(x)
+            For x = 0 To distintos.Count - 1
+                colores(x) = distintos(x)
             Next
 
 
-            Barra.Maximum = tempcolor.Count - 1
+            Barra.Maximum = colores.Count - 1
 
-            For x = 0 To tempcolor.Count - 1
+            For x = 0 To colores.Count - 1
                 Barra.Value = x
 
-                ' Marker pixels are skipped so they never add a thread to temp1.
-                If tempcolor(x).A = 0 Then Continue For
+                ' Marker pixels are skipped so they never add a thread to dmcf.
+                If colores(x).A = 0 Then Continue For
 
-                For z = 0 To numero6 - 1
+                For z = 0 To numcolores - 1
                     ' Sum of absolute R, G and B differences against each of the 447 thread
-                    ' shades. numero6, temp2 and dmc must all keep that same length.
-                    temp2(z) = Math.Abs(CInt(tempcolor(x).R) - CInt(dmc(z).R)) + Math.Abs(CInt(tempcolor(x).G) - CInt(dmc(z).G)) + Math.Abs(CInt(tempcolor(x).B) - CInt(dmc(z).B))
+                    ' shades. numcolores, dif and dmc must all keep that same length.
+                    dif(z) = Math.Abs(CInt(colores(x).R) - CInt(dmc(z).R)) + Math.Abs(CInt(colores(x).G) - CInt(dmc(z).G)) + Math.Abs(CInt(colores(x).B) - CInt(dmc(z).B))
                 Next
 
                 ' IndexOf on the minimum returns the first match, so ties go to the lowest thread
                 ' index.
-                tempmin = Array.IndexOf(temp2.ToArray(), temp2.Min())
-                ' Each thread name is added once, so temp1 and tempn1 never hold more than 447
-                ' entries. tempi counts how many are filled.
-                If Not tempn1.Contains(dmcn(tempmin)) Then
-                    temp1(tempi) = Color.FromArgb(dmc(tempmin).R, dmc(tempmin).G, dmc(tempmin).B)
-                    tempn1(tempi) = dmcn(tempmin)
-                    tempi = tempi + 1
+                masproximo = Array.IndexOf(dif.ToArray(), dif.Min())
+                ' Each thread name is added once, so dmcf and dmcnf never hold more than 447
+                ' entries. numhilos counts how many are filled.
+                If Not dmcnf.Contains(dmcn(masproximo)) Then
+                    dmcf(numhilos) = Color.FromArgb(dmc(masproximo).R, dmc(masproximo).G, dmc(masproximo).B)
+                    dmcnf(numhilos) = dmcn(masproximo)
+                    numhilos = numhilos + 1
                 End If
             Next
 
-            temp2 = (From iv In temp2 Select Integer.MaxValue).ToArray
+            dif = (From iv In dif Select Integer.MaxValue).ToArray
 
             Barra.Value = 0
             Barra.Maximum = PictureBox3.Image.Width - 1
@@ -324,13 +324,13 @@ Partial Public Class Form1
                     If imageninicial(x, y).A <> 0 Then
 
 
-                        ' Each pixel is compared only against the tempi shades collected above
+                        ' Each pixel is compared only against the numhilos shades collected above
                         ' rather than all 447, which keeps the per-pixel cost down.
-                        For z = 0 To tempi - 1
-                            temp2(z) = Math.Abs(CInt(imageninicial(x, y).R) - CInt(temp1(z).R)) + Math.Abs(CInt(imageninicial(x, y).G) - CInt(temp1(z).G)) + Math.Abs(CInt(imageninicial(x, y).B) - CInt(temp1(z).B))
+                        For z = 0 To numhilos - 1
+                            dif(z) = Math.Abs(CInt(imageninicial(x, y).R) - CInt(dmcf(z).R)) + Math.Abs(CInt(imageninicial(x, y).G) - CInt(dmcf(z).G)) + Math.Abs(CInt(imageninicial(x, y).B) - CInt(dmcf(z).B))
                         Next
-                        z = Array.IndexOf(temp2.ToArray(), temp2.Min())
-                        pixel = Color.FromArgb(temp1(z).R, temp1(z).G, temp1(z).B)
+                        z = Array.IndexOf(dif.ToArray(), dif.Min())
+                        pixel = Color.FromArgb(dmcf(z).R, dmcf(z).G, dmcf(z).B)
                         imagenbase.SetPixel(x, y, pixel)
                         imageninicial(x, y) = pixel
 
@@ -358,7 +358,7 @@ Partial Public Class Form1
 
             ' After mapping, the distinct colours are only thread shades plus the marker. This is
             ' used to grey out unused threads.
-            TempObjArray = imageninicial.Cast(Of Object).Select(Function(c) c).Distinct.ToArray
+            distintos = imageninicial.Cast(Of Object).Distinct.ToArray
 
 
             For x = 0 To 446
@@ -369,7 +369,7 @@ Partial Public Class Form1
 
             ' This assumes listahilos holds the 447 threads in the same order as dmc.
             For x = 0 To listahilos.Items.Count - 1
-                If Array.IndexOf(TempObjArray, dmc(x)) < 0 Then
+                If Array.IndexOf(distintos, dmc(x)) < 0 Then
                     listahilos.Items(x).ImageIndex = 0
                     listahilos.Items(x).ForeColor = Color.LightGray
                 End If
@@ -379,23 +379,23 @@ Partial Public Class Form1
                 listahilos.Items.Item(Array.IndexOf(dmc, ListBox2.Items(x))).Checked = True
             Next
 
-            Dim tempobject() As Object
-            Dim tempint4() As Integer
-            Dim tempint5() As Integer
+            Dim sinrepetir() As Object
+            Dim coloresi() As Integer
+            Dim orden() As Integer
 
-            tempobject = imageninicial.Cast(Of Object).Select(Function(c) c).Distinct.ToArray
+            sinrepetir = imageninicial.Cast(Of Object).Distinct.ToArray
 
-            ReDim tempint4(tempobject.Count - 1)
-            For x = 0 To tempint4.Count - 1
-                tempint4(x) = tempobject(x).toargb
+            ReDim coloresi(sinrepetir.Count - 1)
+            For x = 0 To coloresi.Count - 1
+                coloresi(x) = sinrepetir(x).toargb
             Next
 
             ' ToArgb is a signed Integer. Opaque colours (A=255) are negative, so the alpha-0
             ' marker (value 1) sorts first when present. White (-1) comes next, then the others by
             ' red, green and blue, highest first.
-            tempint5 = tempint4.Select(Function(c) c).OrderByDescending(Function(c) c).ToArray
-            For x = 0 To tempint5.Count - 1
-                ListBox1.Items.Add(Color.FromArgb(tempint5(x)))
+            orden = coloresi.OrderByDescending(Function(c) c).ToArray
+            For x = 0 To orden.Count - 1
+                ListBox1.Items.Add(Color.FromArgb(orden(x)))
             Next
 
             Dim grafico3 As Graphics

@@ -140,43 +140,43 @@ Partial Public Class Form1
         '****************** Hilos en blanco ******************
         nci.Text = Str(0)
 
-        Dim auxt As Integer
+        Dim falta As Integer
         Dim i As Integer
         ReDim imageninicial(baseMap.Width - 1, baseMap.Height - 1)
-        Dim auxt1 As Color
+        Dim pixel As Color
         For i = 0 To baseMap.Width - 1
             For j As Integer = 0 To baseMap.Height - 1
-                auxt1 = baseMap.GetPixel(i, j)
+                pixel = baseMap.GetPixel(i, j)
                 ' A pixel counts as opaque only above alpha 192. Its missing alpha is added to
                 ' each channel to blend it toward white, capped at 255. For example, A=200 and R=0
-                ' gives auxt=55, so R becomes 55.
-                auxt = 255 - auxt1.A
-                If auxt < 0 Then auxt = 0
-                If auxt1.A > 192 Then
-                    If auxt + auxt1.R > 255 Then
+                ' gives falta=55, so R becomes 55.
+                falta = 255 - pixel.A
+                If falta < 0 Then falta = 0
+                If pixel.A > 192 Then
+                    If falta + pixel.R > 255 Then
                         x = 255
                     Else
-                        x = auxt + auxt1.R
+                        x = falta + pixel.R
                     End If
-                    If auxt + auxt1.G > 255 Then
+                    If falta + pixel.G > 255 Then
                         y1 = 255
                     Else
-                        y1 = auxt + auxt1.G
+                        y1 = falta + pixel.G
                     End If
-                    If auxt + auxt1.B > 255 Then
+                    If falta + pixel.B > 255 Then
                         z1 = 255
                     Else
-                        z1 = auxt + auxt1.B
+                        z1 = falta + pixel.B
                     End If
-                    auxt1 = Color.FromArgb(255, x, y1, z1)
+                    pixel = Color.FromArgb(255, x, y1, z1)
                 Else
                     ' Pixels at alpha 192 or less become a marker with alpha 0. Every later pass
                     ' skips alpha 0, so these pixels never get a thread.
                     transparencia = True
-                    auxt1 = Color.FromArgb(0, 0, 0, 1)
+                    pixel = Color.FromArgb(0, 0, 0, 1)
                 End If
 
-                imageninicial(i, j) = auxt1
+                imageninicial(i, j) = pixel
             Next
         Next
 

@@ -169,51 +169,51 @@ Partial Public Class Form1
         Label1.Text = "Leyendo colores imagen original..."
         StatusStrip1.Refresh()
         'Añadimos los codigos dmc a la imagen inicial
-        Dim lista() As Object = imageninicial.Cast(Of Object).Select(Function(x) x).Distinct.ToArray
+        Dim lista() As Object = imageninicial.Cast(Of Object).Distinct.ToArray
         fa.Text = CStr(1)
         Me.Text = "EvriRa Versión 3.0 Demo - " & nombre
         Me.Refresh()
         chi.Checked = True
-        Dim imagena(446) As Color
-        Dim imagenb(446) As String
-        Dim imagenc(446) As Integer
-        Dim pepe(lista.Count - 1) As Color
+        Dim dmcf(446) As Color
+        Dim dmcnf(446) As String
+        Dim dif(446) As Integer
+        Dim colores(lista.Count - 1) As Color
         Dim refe As Bitmap
         refe = New Bitmap(PictureBox3.Image)
 
         Me.Cursor = Cursors.WaitCursor
 
-        Dim nn1, nn As Integer
-        nn1 = 447
-        nn = 0
+        Dim numcolores, numhilos As Integer
+        numcolores = 447
+        numhilos = 0
         Label1.Text = "Convirtiendo colores a DMC..."
         StatusStrip1.Refresh()
         For d = 0 To lista.Count - 1
-            pepe(d) = lista(d)
+            colores(d) = lista(d)
         Next d
-        Barra.Maximum = pepe.Count - 1
-        For d = 0 To pepe.Count - 1
+        Barra.Maximum = colores.Count - 1
+        For d = 0 To colores.Count - 1
             Barra.Value = d
-            If pepe(d).A = 0 Then
+            If colores(d).A = 0 Then
                 Continue For
             End If
             ' First pass: each distinct opaque colour picks the nearest of the 447 threads by
             ' summed absolute channel difference. For example, (10,20,30) against (12,18,35)
             ' scores 2+2+5=9.
-            For i = 0 To nn1 - 1
-                imagenc(i) = Math.Abs(CInt(pepe(d).R) - CInt(dmc(i).R)) + Math.Abs(CInt(pepe(d).G) - CInt(dmc(i).G)) + Math.Abs(CInt(pepe(d).B) - CInt(dmc(i).B))
+            For i = 0 To numcolores - 1
+                dif(i) = Math.Abs(CInt(colores(d).R) - CInt(dmc(i).R)) + Math.Abs(CInt(colores(d).G) - CInt(dmc(i).G)) + Math.Abs(CInt(colores(d).B) - CInt(dmc(i).B))
             Next i
             'Buscamos el índice del más próximo
-            i = Array.IndexOf(imagenc.ToArray, imagenc.Min)
-            ' Each thread enters the reduced palette once. nn counts its entries, and imagena and
-            ' imagenb stay parallel by index.
-            If imagenb.Contains(dmcn(i)) = False Then
-                imagena(nn) = Color.FromArgb(pepe(d).A, dmc(i).R, dmc(i).G, dmc(i).B)
-                imagenb(nn) = dmcn(i)
-                nn += 1
+            i = Array.IndexOf(dif.ToArray, dif.Min)
+            ' Each thread enters the reduced palette once. numhilos counts its entries, and dmcf and
+            ' dmcnf stay parallel by index.
+            If dmcnf.Contains(dmcn(i)) = False Then
+                dmcf(numhilos) = Color.FromArgb(colores(d).A, dmc(i).R, dmc(i).G, dmc(i).B)
+                dmcnf(numhilos) = dmcn(i)
+                numhilos += 1
             End If
         Next d
-        imagenc = (From z In imagenc Select Integer.MaxValue).ToArray
+        dif = (From z In dif Select Integer.MaxValue).ToArray
 
         Barra.Value = 0
         Barra.Maximum = PictureBox3.Image.Width - 1
@@ -231,13 +231,13 @@ Partial Public Class Form1
                     Continue For
                 End If
                 ' Second pass: every opaque pixel is redrawn with the nearest colour of the
-                ' reduced palette of nn threads, so the base image only uses threads found above.
-                For f = 0 To nn - 1
-                    imagenc(f) = Math.Abs(CInt(imageninicial(i, j).R) - CInt(imagena(f).R)) + Math.Abs(CInt(imageninicial(i, j).G) - CInt(imagena(f).G)) + Math.Abs(CInt(imageninicial(i, j).B) - CInt(imagena(f).B))
+                ' reduced palette of numhilos threads, so the base image only uses threads found above.
+                For f = 0 To numhilos - 1
+                    dif(f) = Math.Abs(CInt(imageninicial(i, j).R) - CInt(dmcf(f).R)) + Math.Abs(CInt(imageninicial(i, j).G) - CInt(dmcf(f).G)) + Math.Abs(CInt(imageninicial(i, j).B) - CInt(dmcf(f).B))
                 Next f
                 'Buscamos el índice del más próximo
-                f = Array.IndexOf(imagenc.ToArray, imagenc.Min)
-                Dim d As Color = Color.FromArgb(imagena(f).A, imagena(f).R, imagena(f).G, imagena(f).B)
+                f = Array.IndexOf(dif.ToArray, dif.Min)
+                Dim d As Color = Color.FromArgb(dmcf(f).A, dmcf(f).R, dmcf(f).G, dmcf(f).B)
                 refe.SetPixel(i, j, d)
                 imageninicial(i, j) = d
             Next j
@@ -253,7 +253,7 @@ Partial Public Class Form1
 
         'Ahora eliminamos los hilos que no estén en la lista
         'Primero marcamos los que se usan y borramos los que no
-        Dim hilostodos() As Object = imageninicial.Cast(Of Object).Select(Function(x) x).Distinct.ToArray
+        Dim hilostodos() As Object = imageninicial.Cast(Of Object).Distinct.ToArray
         For i = 0 To 446
             listahilos.Items(i).Text = dmcn(i)
             listahilos.Items(i).ImageIndex = i + 1
@@ -274,18 +274,18 @@ Partial Public Class Form1
         Next i
 
         'Obtenemos los colores más frecuentes
-        Dim pepe2() As Object = imageninicial.Cast(Of Object).Select(Function(x) x).Distinct.ToArray
-        Dim gg(pepe2.Count - 1) As Integer
-        For i = 0 To gg.Count - 1
-            gg(i) = pepe2(i).toargb
+        Dim sinrepetir() As Object = imageninicial.Cast(Of Object).Distinct.ToArray
+        Dim coloresi(sinrepetir.Count - 1) As Integer
+        For i = 0 To coloresi.Count - 1
+            coloresi(i) = sinrepetir(i).toargb
         Next i
 
         ' This sorts by the signed ARGB integer, not by frequency. Opaque colours are negative, so
         ' the transparent marker (value 1) comes first, and opaque white (-1) leads the opaque
         ' ones.
-        Dim idc() As Integer = (From m In gg Select m Order By m Descending).ToArray
-        For i = 0 To idc.Count - 1
-            ListBox1.Items.Add(Color.FromArgb(idc(i)))
+        Dim orden() As Integer = (From m In coloresi Select m Order By m Descending).ToArray
+        For i = 0 To orden.Count - 1
+            ListBox1.Items.Add(Color.FromArgb(orden(i)))
         Next i
 
         ' The chart bitmap holds 450 rows of 7 px. Each swatch is 7 px high, so carta1's height is
@@ -495,20 +495,20 @@ parar:
 
     Private Sub AumentarZoomToolStripMenuItem1_Click1(sender As Object, e As EventArgs) Handles AumentarZoomToolStripMenuItem1.Click
         Dim x As Double
-        Dim intrate As Double
+        Dim paso As Double
 
         ' fa.Text must parse as a number. The zoom step is 10 divided by it, and at 10 nothing
         ' happens.
         x = fa.Text
-        intrate = 10 / x
-        If intrate = 1 Then
+        paso = 10 / x
+        If paso = 1 Then
             Exit Sub
         Else
             ' Each step at most doubles the view.
-            If intrate > 2 Then
-                intrate = 2
+            If paso > 2 Then
+                paso = 2
             Else
-                intrate = 10 / x
+                paso = 10 / x
             End If
             ' Exactly at the pixel limit, nothing more is done.
             If CInt(PictureBox3.Image.Width * PictureBox3.Image.Height * x ^ 2) = 18000000 Then
@@ -517,10 +517,10 @@ parar:
                 ' The zoomed base image is kept to at most 18,000,000 pixels. Example: a 3000x2000
                 ' image at factor 1 would reach 24,000,000 when doubled, so the step becomes
                 ' sqrt(3), about 1.73.
-                If PictureBox3.Image.Width * PictureBox3.Image.Height * (intrate * x) ^ 2 > 18000000 Then
-                    intrate = Math.Sqrt(18000000 / PictureBox3.Image.Width / PictureBox3.Image.Height) / x
+                If PictureBox3.Image.Width * PictureBox3.Image.Height * (paso * x) ^ 2 > 18000000 Then
+                    paso = Math.Sqrt(18000000 / PictureBox3.Image.Width / PictureBox3.Image.Height) / x
                 End If
-                zoom3("Ampliando la imagen base...", PictureBox3, PictureBox1, intrate, Panel1, hs, vs, -1, -1)
+                zoom3("Ampliando la imagen base...", PictureBox3, PictureBox1, paso, Panel1, hs, vs, -1, -1)
 
                 If PictureBox2.Enabled Then
                     zoom3("Ampliando la imagen del patrón...", PictureBox4, PictureBox2, 1, Panel2, hs1, vs1, -1, -1)

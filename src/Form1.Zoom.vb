@@ -11,8 +11,8 @@ Partial Public Class Form1
         ' 3.
         fa.Text = factor * fa.Text
         ' Colours are always counted from imageninicial, even when the pattern is drawn.
-        Dim element_in_arr() As Object = (From tonos In imageninicial.Cast(Of Object) Select d = tonos).Distinct.ToArray
-        If element_in_arr.Count > 1 Then Label2.Text = element_in_arr.Count Else Label2.Text = 1
+        Dim distintos() As Object = imageninicial.Cast(Of Object).Distinct.ToArray
+        If distintos.Count > 1 Then Label2.Text = distintos.Count Else Label2.Text = 1
         ' With transparency, one of the counted colours is the transparent one, shown as "+ T".
         If transparencia Then Label2.Text = Val(Label2.Text) - 1 & " + T"
         ' Rounds the zoom to two decimals; e.g. 1.2345 shows as 1.23X.
@@ -97,8 +97,8 @@ Partial Public Class Form1
         Me.Cursor = Cursors.WaitCursor
         ' Same redraw as zoom3, but the position and scroll bars are left as they are.
         fa.Text = factor * fa.Text
-        Dim element_in_arr() As Object = (From tonos In imageninicial.Cast(Of Object) Select d = tonos).Distinct.ToArray
-        If element_in_arr.Count > 1 Then Label2.Text = element_in_arr.Count Else Label2.Text = 1
+        Dim distintos() As Object = imageninicial.Cast(Of Object).Distinct.ToArray
+        If distintos.Count > 1 Then Label2.Text = distintos.Count Else Label2.Text = 1
         If transparencia Then Label2.Text = Val(Label2.Text) - 1 & " + T"
         zoom.Text = CInt(CSng(fa.Text) * 100) / 100 & "X"
         puntos.Text = PictureBox3.Image.Width & " x " & PictureBox3.Image.Height
