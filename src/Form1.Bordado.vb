@@ -235,10 +235,10 @@ Partial Public Class Form1
         Dim cordmc() As Object
         Dim graf As Graphics
         Dim ii, jj As Integer
-        Dim hm As Integer()
+        Dim contapuntos As Integer()
         Dim numcolor As Integer
-        Dim numdmc As String
-        Dim numdmc2 As Single
+        Dim textomadejas As String
+        Dim madejas As Single
         dibu2 = New Bitmap(1043, 1475)
         Dim anterior As Image = PictureBox11.Image
         PictureBox11.Image = dibu2
@@ -358,11 +358,11 @@ Partial Public Class Form1
             graf.DrawString("m. = metros de hilo     @ = nº de madejas de 8 m     Cálculo realizado para Aida 14 (5,5 puntos/cm) con el hilo entero (6 hebras)     Numeración DMC", Label8.Font, Brushes.Black, 25, 1320)
             graf.DrawString((CStr(cordmc.Count) & " Colores           " & CStr(imagenpatron.GetLength(0)) & " x " & CStr(imagenpatron.GetLength(1)) & " Puntos              " & CStr(-tracv.Minimum * (trac.Maximum - 1)) & " Hojas"), Label8.Font, Brushes.Black, 25, 1350)
             ' Counts stitches per colour, a full scan for each colour.
-            ReDim hm(cordmc.Count - 1)
+            ReDim contapuntos(cordmc.Count - 1)
             For i = 0 To cordmc.Count - 1
                 For ii = 0 To imagenpatron.GetLength(0) - 1
                     For jj = 0 To imagenpatron.GetLength(1) - 1
-                        If imagenpatron(ii, jj) = cordmc(i) Then hm(i) += 1
+                        If imagenpatron(ii, jj) = cordmc(i) Then contapuntos(i) += 1
                     Next
                 Next
             Next
@@ -377,30 +377,30 @@ Partial Public Class Form1
                 graf.DrawString(dmcn(Array.IndexOf((dmc), (cordmc(i)))), fa.Font, Brushes.Black, 50 + 150 * Int(i / 26), 28 + (i Mod 26) * 50)
                 ' 0.88 cm of thread per stitch, shown in metres to two decimals. Example: 500
                 ' stitches gives 4.4 m.
-                graf.DrawString(CStr((CInt(hm(i) * 0.88) / 100)) & " m.", Label8.Font, Brushes.Black, 100 + 150 * Int(i / 26), 19 + (i Mod 26) * 50)
-                graf.DrawString(CStr(hm(i)) & " ptos", Label8.Font, Brushes.Black, 100 + 150 * Int(i / 26), 45 + (i Mod 26) * 50)
+                graf.DrawString(CStr((CInt(contapuntos(i) * 0.88) / 100)) & " m.", Label8.Font, Brushes.Black, 100 + 150 * Int(i / 26), 19 + (i Mod 26) * 50)
+                graf.DrawString(CStr(contapuntos(i)) & " ptos", Label8.Font, Brushes.Black, 100 + 150 * Int(i / 26), 45 + (i Mod 26) * 50)
                 ' Skeins of 8 m. Example: 1500 stitches is 13.2 m, or 1.65 skeins, shown as "1+3/4
                 ' @".
-                numdmc2 = hm(i) * 0.88 / 100 / 8
-                numdmc = ""
+                madejas = contapuntos(i) * 0.88 / 100 / 8
+                textomadejas = ""
                 ' Rounds up to the next quarter skein. A whole value such as 2.0 also falls in
                 ' this first band.
-                If numdmc2 <= Int(numdmc2) + 0.25 Then
-                    numdmc = Int(numdmc2) & "+1/4 " & "@"
+                If madejas <= Int(madejas) + 0.25 Then
+                    textomadejas = Int(madejas) & "+1/4 " & "@"
                 Else
-                    If numdmc2 > Int(numdmc2) + 0.25 And numdmc2 <= Int(numdmc2) + 0.5 Then
-                        numdmc = Int(numdmc2) & "+1/2 " & "@"
+                    If madejas > Int(madejas) + 0.25 And madejas <= Int(madejas) + 0.5 Then
+                        textomadejas = Int(madejas) & "+1/2 " & "@"
                     Else
-                        If numdmc2 > Int(numdmc2) + 0.5 And numdmc2 <= Int(numdmc2) + 0.75 Then
-                            numdmc = Int(numdmc2) & "+3/4 " & "@"
+                        If madejas > Int(madejas) + 0.5 And madejas <= Int(madejas) + 0.75 Then
+                            textomadejas = Int(madejas) & "+3/4 " & "@"
                         Else
-                            If numdmc2 > Int(numdmc2) + 0.75 Then
-                                numdmc = Int(numdmc2) + 1 & " @"
+                            If madejas > Int(madejas) + 0.75 Then
+                                textomadejas = Int(madejas) + 1 & " @"
                             End If
                         End If
                     End If
                 End If
-                graf.DrawString(numdmc, Label8.Font, Brushes.Black, 100 + 150 * Int(i / 26), 32 + (i Mod 26) * 50)
+                graf.DrawString(textomadejas, Label8.Font, Brushes.Black, 100 + 150 * Int(i / 26), 32 + (i Mod 26) * 50)
                 If cordmc(i).a <> 0 Then
 
                     If ToolStripMenuItem23.Checked = True Then

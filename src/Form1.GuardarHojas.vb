@@ -170,8 +170,8 @@ Partial Public Class Form1
 
 
             Dim contapuntos(existentes.Count - 1) As Integer
-            Dim lentejuela As Single
-            Dim textolent As String
+            Dim madejas As Single
+            Dim textomadejas As String
 
             For indic = 0 To existentes.Count - 1
                 For hh = 0 To imagenpatron.GetLength(0) - 1
@@ -201,22 +201,22 @@ Partial Public Class Form1
 
                 ' Skeins of 8 m, from 0.88 cm of thread per stitch: 1000 stitches give 8.8 m and
                 ' 1.1 skeins.
-                lentejuela = contapuntos(indic) * 0.88 / 100 / 8
-                textolent = ""
+                madejas = contapuntos(indic) * 0.88 / 100 / 8
+                textomadejas = ""
 
                 ' Rounds up to the next quarter skein, and a whole count still gets a quarter
                 ' more: 1.1 shows "1+1/4 @", 2.0 shows "2+1/4 @", 1.8 shows "2 @".
-                If lentejuela <= Int(lentejuela) + 0.25 Then
-                    textolent = Int(lentejuela) & "+1/4 @"
-                ElseIf (lentejuela > (Int(lentejuela) + 0.25)) And lentejuela <= (Int(lentejuela) + 0.5) Then
-                    textolent = Int(lentejuela) & "+1/2 @"
-                ElseIf (lentejuela > (Int(lentejuela) + 0.5)) And lentejuela <= (Int(lentejuela) + 0.75) Then
-                    textolent = Int(lentejuela) & "+3/4 @"
-                ElseIf lentejuela > (Int(lentejuela) + 0.75) Then
-                    textolent = Int(lentejuela) + 1 & " @"
+                If madejas <= Int(madejas) + 0.25 Then
+                    textomadejas = Int(madejas) & "+1/4 @"
+                ElseIf (madejas > (Int(madejas) + 0.25)) And madejas <= (Int(madejas) + 0.5) Then
+                    textomadejas = Int(madejas) & "+1/2 @"
+                ElseIf (madejas > (Int(madejas) + 0.5)) And madejas <= (Int(madejas) + 0.75) Then
+                    textomadejas = Int(madejas) & "+3/4 @"
+                ElseIf madejas > (Int(madejas) + 0.75) Then
+                    textomadejas = Int(madejas) + 1 & " @"
                 End If
 
-                g.DrawString(textolent, Label8.Font, Brushes.Black, 100 + (150 * Int(indic / 26)), 32 + ((indic Mod 26) * 50))
+                g.DrawString(textomadejas, Label8.Font, Brushes.Black, 100 + (150 * Int(indic / 26)), 32 + ((indic Mod 26) * 50))
 
                 If existentes(indic).A <> 0 Then
                     If ToolStripMenuItem23.Checked Then

@@ -145,7 +145,7 @@ Partial Public Class Form1
             ' The sheet count is vertical pages times horizontal grid pages, which leaves out the
             ' legend page.
             g.DrawString(tabla.Count.ToString + " Colores           " + imagenpatron.GetLength(0).ToString + " x " + imagenpatron.GetLength(1).ToString + " Puntos              " + (-tracv.Minimum * (trac.Maximum - 1)).ToString + " Hojas", Label8.Font, Brushes.Black, 25, 1350)
-            Dim nombres(tabla.Count - 1) As Integer
+            Dim contapuntos(tabla.Count - 1) As Integer
             Dim c As Integer
 
             ' Counts stitches per colour with a full scan for each colour, so the cost is colours
@@ -154,13 +154,13 @@ Partial Public Class Form1
                 For i = 0 To imagenpatron.GetLength(0) - 1
                     For j = 0 To imagenpatron.GetLength(1) - 1
                         If imagenpatron(i, j) = CType(tabla(c), Color) Then
-                            nombres(c) = nombres(c) + 1
+                            contapuntos(c) = contapuntos(c) + 1
                         End If
                     Next
                 Next
             Next
-            Dim nombre As String
-            Dim dec As Single
+            Dim textomadejas As String
+            Dim madejas As Single
             For c = 0 To tabla.Count - 1
                 If tabla(c).A <> 0 Then
                     If ToolStripMenuItem24.Checked = True Then
@@ -173,22 +173,22 @@ Partial Public Class Form1
                     g.DrawString(dmcn(Array.IndexOf(dmc, tabla(c))), fa.Font, Brushes.Black, 50 + 150 * Int(c / 26), 28 + (c Mod 26) * 50)
                     ' 0.0088 m of thread per stitch, rounded to centimetres. 500 stitches shows
                     ' "4.4 m.".
-                    g.DrawString(CStr(CInt(nombres(c) * 0.88) / 100) + " m.", Label8.Font, Brushes.Black, 100 + 150 * Int(c / 26), 19 + (c Mod 26) * 50)
-                    g.DrawString(nombres(c).ToString + " ptos", Label8.Font, Brushes.Black, 100 + 150 * Int(c / 26), 45 + (c Mod 26) * 50)
+                    g.DrawString(CStr(CInt(contapuntos(c) * 0.88) / 100) + " m.", Label8.Font, Brushes.Black, 100 + 150 * Int(c / 26), 19 + (c Mod 26) * 50)
+                    g.DrawString(contapuntos(c).ToString + " ptos", Label8.Font, Brushes.Black, 100 + 150 * Int(c / 26), 45 + (c Mod 26) * 50)
                     ' Skeins of 8 m, rounded up to the next quarter. 500 stitches gives 0.55 and
                     ' prints "0+3/4 @". An exact whole value such as 1.0 still prints "1+1/4 @".
-                    dec = ((nombres(c) * 0.88 / 100) / 8)
-                    nombre = ""
-                    If dec <= Int(dec) + 0.25 Then
-                        nombre = Int(dec).ToString + "+1/4 @"
-                    ElseIf dec > Int(dec) + 0.25 And dec <= Int(dec) + 0.5 Then
-                        nombre = Int(dec).ToString + "+1/2 @"
-                    ElseIf dec > Int(dec) + 0.5 And dec <= Int(dec) + 0.75 Then
-                        nombre = Int(dec).ToString + "+3/4 @"
-                    ElseIf dec > Int(dec) + 0.75 Then
-                        nombre = (Int(dec) + 1).ToString + " @"
+                    madejas = ((contapuntos(c) * 0.88 / 100) / 8)
+                    textomadejas = ""
+                    If madejas <= Int(madejas) + 0.25 Then
+                        textomadejas = Int(madejas).ToString + "+1/4 @"
+                    ElseIf madejas > Int(madejas) + 0.25 And madejas <= Int(madejas) + 0.5 Then
+                        textomadejas = Int(madejas).ToString + "+1/2 @"
+                    ElseIf madejas > Int(madejas) + 0.5 And madejas <= Int(madejas) + 0.75 Then
+                        textomadejas = Int(madejas).ToString + "+3/4 @"
+                    ElseIf madejas > Int(madejas) + 0.75 Then
+                        textomadejas = (Int(madejas) + 1).ToString + " @"
                     End If
-                    g.DrawString(nombre, Label8.Font, Brushes.Black, 100 + 150 * Int(c / 26), 32 + (c Mod 26) * 50)
+                    g.DrawString(textomadejas, Label8.Font, Brushes.Black, 100 + 150 * Int(c / 26), 32 + (c Mod 26) * 50)
 
                     If ToolStripMenuItem23.Checked = True Then
                         If ToolStripMenuItem24.Checked = True Then
