@@ -121,12 +121,12 @@ Partial Public Class Form1
         mm4.Checked = False
         mm3.Checked = False
         mm25.Checked = False
-        Dim zoom As Single = 1
+        Dim escala As Single = 1
         ' One sheet holds 55 rows by 37 columns at 25 px per cell, which is 925 x 1375 px. That
         ' fits the 1043 x 1475 page inside the margins and leaves room for the footer at Height -
         ' 90.
-        Dim espaciadoh As Integer = Int(55 / zoom)
-        Dim espaciadoa As Integer = Int(37 / zoom)
+        Dim espaciadoh As Integer = Int(55 / escala)
+        Dim espaciadoa As Integer = Int(37 / escala)
 
         Dim altocartonb, anchocartonb As Integer
 
@@ -159,9 +159,9 @@ Partial Public Class Form1
             For j = 0 To b2
                 ' Column numbers appear every 10 cells and are shifted left 5 px per digit. The
                 ' count continues across sheets through (trac.Value - 1) * 37.
-                If j = 0 AndAlso i Mod 10 = 0 Then g.DrawString(i + (trac.Value - 1) * espaciadoa, Label8.Font, Brushes.Black, CInt(i * 25 * zoom - 5 * Len(CStr(i + (trac.Value - 1) * 37))), -15)
-                If i = 0 AndAlso j Mod 10 = 0 Then g.DrawString(j + (0 - tracv.Value - 1) * espaciadoh, Label8.Font, Brushes.Black, -25, CInt(j * 25 * zoom - 7))
-                g.ScaleTransform(zoom, zoom)
+                If j = 0 AndAlso i Mod 10 = 0 Then g.DrawString(i + (trac.Value - 1) * espaciadoa, Label8.Font, Brushes.Black, CInt(i * 25 * escala - 5 * Len(CStr(i + (trac.Value - 1) * espaciadoa))), -15)
+                If i = 0 AndAlso j Mod 10 = 0 Then g.DrawString(j + (0 - tracv.Value - 1) * espaciadoh, Label8.Font, Brushes.Black, -25, CInt(j * 25 * escala - 7))
+                g.ScaleTransform(escala, escala)
                 Using pincel As New SolidBrush(imagenpatron(i, j))
                     g.FillRectangle(pincel, i * 25, j * 25, 25, 25)
                 End Using
@@ -180,13 +180,13 @@ Partial Public Class Form1
                 End If
                 ' The scale is undone after each cell so the next labels stay in unscaled page
                 ' units.
-                g.ScaleTransform(1 / zoom, 1 / zoom)
+                g.ScaleTransform(1 / escala, 1 / escala)
             Next
         Next
 
         Barra.Value = 0
 
-        g.DrawRectangle(Pens.Black, 0, 0, (b1 + 1) * zoom * 25, (b2 + 1) * zoom * 25 + 1)
+        g.DrawRectangle(Pens.Black, 0, 0, (b1 + 1) * escala * 25, (b2 + 1) * escala * 25 + 1)
         If PictureBox8.Enabled = True Then g.DrawImage(PictureBox8.Image, 5, carton2.Height - 90)
         If texto1.Enabled = True Then g.DrawString(texto1.Text, texto1.Font, Brushes.Black, 40, carton2.Height - 90)
         If texto2.Enabled = True Then g.DrawString(texto2.Text, texto2.Font, Brushes.Black, 320, carton2.Height - 90)
@@ -226,7 +226,7 @@ Partial Public Class Form1
         PictureBox12.Location = New Point((Int((0 - PictureBox12.Width + Panel7.Width) / 2)) - 1, (Int((0 - PictureBox12.Height + Panel7.Height) / 2)) - 1)
 
         Dim g2 As Graphics = Graphics.FromImage(PictureBox12.Image)
-        For i = 0 To PictureBox12.Image.Width - 1 Step CInt(37 / zoom)
+        For i = 0 To PictureBox12.Image.Width - 1 Step espaciadoa
             ' A white line with a black one beside it keeps each sheet border visible over both
             ' light and dark cells. The overview has one pixel per stitch, so columns are stepped
             ' every 37 px and rows every 55 px, matching one sheet.
@@ -234,7 +234,7 @@ Partial Public Class Form1
             g2.DrawLine(Pens.Black, i + 1, 0, i + 1, PictureBox12.Image.Height - 1)
         Next
 
-        For i = 0 To PictureBox12.Image.Height - 1 Step CInt(55 / zoom)
+        For i = 0 To PictureBox12.Image.Height - 1 Step espaciadoh
             g2.DrawLine(Pens.White, 0, i, PictureBox12.Image.Width - 1, i)
             g2.DrawLine(Pens.Black, 0, i + 1, PictureBox12.Image.Width - 1, i + 1)
         Next
@@ -263,13 +263,13 @@ Partial Public Class Form1
             vs2.Enabled = False
         End If
         p12 = 1 : p13 = 1
-        If PictureBox12.Image.Width Mod CInt(37 / zoom) = 0 Then p12 = 0
-        If PictureBox12.Image.Height Mod CInt(55 / zoom) = 0 Then p13 = 0
-        trac.Maximum = Int(PictureBox12.Image.Width / 37 * zoom) + p12 + 1
+        If PictureBox12.Image.Width Mod espaciadoa = 0 Then p12 = 0
+        If PictureBox12.Image.Height Mod espaciadoh = 0 Then p13 = 0
+        trac.Maximum = Int(PictureBox12.Image.Width / 37 * escala) + p12 + 1
         ' A vertical TrackBar puts its Maximum at the top, so sheet rows are stored as negative
         ' values and -1 is the top row of sheets. A 120 px tall image gives Int(120/55) = 2, plus
         ' 1 for the remainder, so Minimum is -3.
-        tracv.Maximum = -1 : tracv.Minimum = -(Int(PictureBox12.Image.Height / 55 * zoom) + p13)
+        tracv.Maximum = -1 : tracv.Minimum = -(Int(PictureBox12.Image.Height / 55 * escala) + p13)
         trac.Value = 1 : tracv.Value = -1
         trac.Enabled = True : tracv.Enabled = True
         Label7.Visible = True : Label7.Enabled = True
