@@ -1,6 +1,3 @@
-Imports System.Windows
-Imports System.Security.Permissions
-
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 

@@ -1,4 +1,3 @@
-Imports System.Threading.Thread
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 

@@ -1,5 +1,4 @@
 Option Strict Off
-Imports System.Drawing
 Imports System.Drawing.Imaging
 
 Partial Public Class Form1

@@ -1,6 +1,4 @@
 Imports System.Drawing.Imaging
-Imports System.Drawing.Drawing2D
-Imports System.IO.Path
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 

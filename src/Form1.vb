@@ -1,7 +1,3 @@
-Imports System.Drawing.Drawing2D
-Imports System.ComponentModel.Design
-Imports System.Drawing.Imaging
-
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
