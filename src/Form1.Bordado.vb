@@ -267,31 +267,30 @@ Partial Public Class Form1
         ' px. Example: at 0.5, mh = 110 and nh = 74 with 12.5 px cells.
         mh = Int(55 / por)
         nh = Int(37 / por)
-        ' x holds the pattern height (rows) and y the width (columns).
-        x = PictureBox4.Image.Height
-        y = PictureBox4.Image.Width
+        y = PictureBox4.Image.Height
+        x = PictureBox4.Image.Width
         Dim lx, ly As Integer
         ' The last column sheet shows only the remainder. Example: width 100 with nh 37 leaves 26
-        ' columns, so ly = 25.
+        ' columns, so lx = 25.
         If trac.Value = trac.Maximum - 1 Then
-            If y Mod nh = 0 Then
-                ly = nh - 1
+            If x Mod nh = 0 Then
+                lx = nh - 1
             Else
-                ly = y Mod nh - 1
+                lx = x Mod nh - 1
             End If
         Else
-            ly = nh - 1
+            lx = nh - 1
         End If
         ' tracv runs through negative values. -1 is the first row of sheets and Minimum is the
         ' last, so row offset (-tracv.Value - 1) * mh.
         If tracv.Value = tracv.Minimum Then
-            If x Mod mh = 0 Then
-                lx = mh - 1
+            If y Mod mh = 0 Then
+                ly = mh - 1
             Else
-                lx = x Mod mh - 1
+                ly = y Mod mh - 1
             End If
         Else
-            lx = mh - 1
+            ly = mh - 1
         End If
 
         If ToolStripMenuItem24.Checked = True Then
@@ -302,37 +301,37 @@ Partial Public Class Form1
         ' Same distinct query as the legend, so a symbol's index here matches its legend entry.
         cordmc = (From pixel In imagenpatron Select pixel Where pixel.A <> 0 Distinct).ToArray
         If trac.Value < trac.Maximum Then
-            For i = 0 To ly
-                For j = 0 To lx
-                    y = i + (trac.Value - 1) * nh
-                    x = j + (0 - tracv.Value - 1) * mh
+            For i = 0 To lx
+                For j = 0 To ly
+                    x = i + (trac.Value - 1) * nh
+                    y = j + (0 - tracv.Value - 1) * mh
                     ' Numbers are the 0-based stitch index, printed every 10th column along the
                     ' top and every 10th row at the left.
                     If j = 0 Then
-                        If y Mod 10 = 0 Then graf.DrawString(y, Label8.Font, Brushes.Black, CInt(i * 25 * por - 5 * Len(CStr(y))), -15)
+                        If x Mod 10 = 0 Then graf.DrawString(x, Label8.Font, Brushes.Black, CInt(i * 25 * por - 5 * Len(CStr(x))), -15)
                     End If
                     If i = 0 Then
-                        If x Mod 10 = 0 Then graf.DrawString(x, Label8.Font, Brushes.Black, -25, CInt(j * 25 * por - 7))
+                        If y Mod 10 = 0 Then graf.DrawString(y, Label8.Font, Brushes.Black, -25, CInt(j * 25 * por - 7))
                     End If
                     ' Scaling applies to the cell only, so the labels stay full size. Every
                     ' ScaleTransform here must be paired with the undo below, or scaling compounds
                     ' across cells.
                     graf.ScaleTransform(por, por)
                     If ToolStripMenuItem24.Checked = True Then
-                        Using pincel As New SolidBrush(imagenpatron(y, x))
+                        Using pincel As New SolidBrush(imagenpatron(x, y))
                             graf.FillRectangle(pincel, i * 25, j * 25, 25, 25)
                         End Using
                     End If
-                    dib(y, x, i, j, graf, pluma2)
-                    If imagenpatron(y, x).A <> 0 Then
-                        numcolor = Array.IndexOf(cordmc, (imagenpatron(y, x)))
+                    dib(x, y, i, j, graf, pluma2)
+                    If imagenpatron(x, y).A <> 0 Then
+                        numcolor = Array.IndexOf(cordmc, (imagenpatron(x, y)))
                         If ToolStripMenuItem23.Checked = True Then
                             If ToolStripMenuItem24.Checked = True Then
                                 ' The ImageList holds two symbols per colour. The even one is for
                                 ' light cells (R+G+B above 402, an average of about 134) and the
                                 ' odd one is for dark cells. This needs at least 2 x colours
                                 ' images.
-                                If CInt(imagenpatron(y, x).R) + CInt(imagenpatron(y, x).G) + CInt(imagenpatron(y, x).B) > 402 Then
+                                If CInt(imagenpatron(x, y).R) + CInt(imagenpatron(x, y).G) + CInt(imagenpatron(x, y).B) > 402 Then
                                     graf.DrawImage(ImageList1.Images(numcolor * 2), i * 25, j * 25)
                                 Else
                                     graf.DrawImage(ImageList1.Images(numcolor * 2 + 1), i * 25, j * 25)
@@ -353,7 +352,7 @@ Partial Public Class Form1
             Label7.Location = New System.Drawing.Point((trac.Value - 1) * nh * PictureBox12.Width / PictureBox12.Image.Width + PictureBox12.Location.X, (-tracv.Value - 1) * mh * PictureBox12.Height / PictureBox12.Image.Height + PictureBox12.Location.Y)
             Label7.Visible = True
             tracv.Enabled = True
-            graf.DrawRectangle(Pens.Black, 0, 0, (ly + 1) * por * 25, (lx + 1) * por * 25)
+            graf.DrawRectangle(Pens.Black, 0, 0, (lx + 1) * por * 25, (ly + 1) * por * 25)
         Else
             graf.DrawString("m. = metros de hilo     @ = nº de madejas de 8 m     Cálculo realizado para Aida 14 (5,5 puntos/cm) con el hilo entero (6 hebras)     Numeración DMC", Label8.Font, Brushes.Black, 25, 1320)
             graf.DrawString((CStr(cordmc.Count) & " Colores           " & CStr(imagenpatron.GetLength(0)) & " x " & CStr(imagenpatron.GetLength(1)) & " Puntos              " & CStr(-tracv.Minimum * (trac.Maximum - 1)) & " Hojas"), Label8.Font, Brushes.Black, 25, 1350)
