@@ -165,36 +165,36 @@ Partial Public Class Form1
             Dim res As Integer = 10
             ' One stitch tile is built per distinct colour of the pattern. Pixels are later
             ' matched back to their tile by Array.IndexOf on this array.
-            Dim musgos = (From elemento As Object In imagenpatron Select elemento).Distinct.ToArray
-            Dim musgos2(musgos.Count - 1) As Color
-            For contador = 0 To musgos2.Count - 1
-                musgos2(contador) = musgos(contador)
+            Dim lista = (From elemento As Object In imagenpatron Select elemento).Distinct.ToArray
+            Dim colores(lista.Count - 1) As Color
+            For contador = 0 To colores.Count - 1
+                colores(contador) = lista(contador)
             Next
-            Dim copiademipatron As New Bitmap(PictureBox7.Image)
-            Dim tonos(musgos2.Count - 1) As Bitmap
-            For contadortonos As Integer = 0 To musgos2.Count - 1
+            Dim copiadepuntada As New Bitmap(PictureBox7.Image)
+            Dim tonos(colores.Count - 1) As Bitmap
+            For contadortonos As Integer = 0 To colores.Count - 1
                 tonos(contadortonos) = New Bitmap(PictureBox7.Image)
             Next
             Label1.Text = "Creando bordado..."
             StatusStrip1.Refresh()
             ' One progress scale covers both phases: the colour loop first, then the column loop,
-            ' which adds musgos2.Count − 1 as an offset.
-            Barra.Maximum = musgos2.Count - 1 + PictureBox4.Image.Width - 1
-            For contadortonos As Integer = 0 To musgos2.Count - 1
+            ' which adds colores.Count − 1 as an offset.
+            Barra.Maximum = colores.Count - 1 + PictureBox4.Image.Width - 1
+            For contadortonos As Integer = 0 To colores.Count - 1
                 Barra.Value = contadortonos
                 ' Only the top-left res x res block of each tone bitmap is recoloured, and only
                 ' that block is ever used.
                 For bi As Integer = 0 To res - 1
                     For bj As Integer = 0 To res - 1
-                        colorpixel = copiademipatron.GetPixel(bi, bj)
+                        colorpixel = copiadepuntada.GetPixel(bi, bj)
                         ' Template pixels of exactly (105,85,79) are copied unchanged. Every other
                         ' pixel is shifted by (thread colour − 150) per channel and clamped to
                         ' 0–255. For example, template R 180 with thread R 60 gives 180 − 150 + 60
                         ' = 90.
                         If colorpixel <> Color.FromArgb(105, 85, 79) Then
-                            rojo = colorpixel.R - 150 + musgos2(contadortonos).R
-                            verde = colorpixel.G - 150 + musgos2(contadortonos).G
-                            azul = colorpixel.B - 150 + musgos2(contadortonos).B
+                            rojo = colorpixel.R - 150 + colores(contadortonos).R
+                            verde = colorpixel.G - 150 + colores(contadortonos).G
+                            azul = colorpixel.B - 150 + colores(contadortonos).B
                             If rojo < 0 Then rojo = 0
                             If rojo > 255 Then rojo = 255
                             If verde < 0 Then verde = 0
@@ -228,18 +228,18 @@ Partial Public Class Form1
                 Next
             Next
             For i = 0 To PictureBox4.Image.Width - 1
-                Barra.Value = i + musgos2.Count - 1
+                Barra.Value = i + colores.Count - 1
                 For ii = 0 To PictureBox4.Image.Height - 1
                     ' Fully transparent pattern pixels get no stitch, so the fabric shows through.
                     If copiamipatron.GetPixel(i, ii).A <> 0 Then
-                        oG.DrawImage(tonos(Array.IndexOf(musgos2, copiamipatron.GetPixel(i, ii))), i * res + 100, ii * res + 100)
+                        oG.DrawImage(tonos(Array.IndexOf(colores, copiamipatron.GetPixel(i, ii))), i * res + 100, ii * res + 100)
                     End If
                 Next
             Next
             oG.Dispose()
             copiamipatron.Dispose()
             copiademifondo.Dispose()
-            copiademipatron.Dispose()
+            copiadepuntada.Dispose()
             Array.ForEach(tonos, Sub(tono) tono.Dispose())
             Barra.Value = 0
             Label1.Text = "Terminado"
@@ -304,7 +304,7 @@ eee:
     Private Sub ColorDeTelaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorDeTelaToolStripMenuItem.Click
         If ColorDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
-        Dim coloraño As Color = ColorDialog1.Color
+        Dim colortela As Color = ColorDialog1.Color
         ' Starts from the PictureBox19 base every time, so repeated colour changes do not
         ' accumulate.
         Dim copia As New Bitmap(PictureBox19.Image)
@@ -314,9 +314,9 @@ eee:
                     ' Channel = base + chosen − 255, clamped, so a white base pixel takes exactly
                     ' the chosen colour. For example, base 200 with chosen 128 gives 73. Only
                     ' fully opaque pixels are changed.
-                    Dim rojo As Integer = Int(copia.GetPixel(i, ii).R) + Int(coloraño.R) - 255
-                    Dim verde As Integer = Int(copia.GetPixel(i, ii).G) + Int(coloraño.G) - 255
-                    Dim azul As Integer = Int(copia.GetPixel(i, ii).B) + Int(coloraño.B) - 255
+                    Dim rojo As Integer = Int(copia.GetPixel(i, ii).R) + Int(colortela.R) - 255
+                    Dim verde As Integer = Int(copia.GetPixel(i, ii).G) + Int(colortela.G) - 255
+                    Dim azul As Integer = Int(copia.GetPixel(i, ii).B) + Int(colortela.B) - 255
                     If rojo < 0 Then rojo = 0
                     If rojo > 255 Then rojo = 255
                     If verde < 0 Then verde = 0
